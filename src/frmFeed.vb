@@ -1,0 +1,33 @@
+Public Class frmFeed
+
+    ''' <summary>
+    ''' The borderless text boxes get a gray frame drawn here.
+    ''' </summary>
+    Private Sub frmFeed_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+        Dim g As Graphics = e.Graphics
+        Dim p As Pen = Pens.Gray
+        Dim r(1) As Rectangle
+        r(0) = BoundsToRect(txtRssTitle.Bounds)
+        r(1) = BoundsToRect(txtRssUrl.Bounds)
+        g.DrawRectangles(p, r)
+    End Sub
+
+    Private Sub TextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRssTitle.TextChanged, txtRssUrl.TextChanged
+        Dim t As TextBox = CType(sender, TextBox)
+        If Not IsNothing(t.Text) Then
+            ' Strips line breaks Enter adds in these multiline boxes; assigning Text re-raises
+            ' this event, which stops once nothing changes.
+            t.Text = t.Text.Trim(Chr(13), Chr(10))
+        End If
+        t = Nothing
+    End Sub
+
+    Private Sub frmFeed_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        g_ModalCount += 1
+    End Sub
+
+    Private Sub frmFeed_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        g_ModalCount -= 1
+    End Sub
+
+End Class
