@@ -56,6 +56,12 @@ Partial Public Class CBar
     Private m_ThreadWaits As Boolean
     Private Shared m_Tip As CSuperTip
     Private Delegate Sub CompleteHandler(ByVal Success As Boolean)
+    ''' <summary>
+    ''' Values of Type, in the order of the tabs of frmSources.
+    ''' </summary>
+    Public Const TYPE_HEADLINES As Integer = 0
+    Public Const TYPE_AUTHENTICATED As Integer = 1
+    Public Const TYPE_QUOTES As Integer = 2
     Private Declare Auto Function PlaySound Lib "winmm.dll" ( _
                  ByVal lpszName As String, _
                  ByVal hModule As Int32, _
@@ -396,22 +402,20 @@ Partial Public Class CBar
         End If
     End Sub
     ''' <summary>
-    ''' Handles Complete on the thread that raised it. When the bar is closing it only ends that
-    ''' thread's message loop. Otherwise it waits in 100 ms steps until m_SyncWait is 0, then passes
-    ''' the rebuild to the UI thread with BeginInvoke.
+    ''' Handles Complete on the thread that raised it. When the bar is closing it does nothing, and
+    ''' the thread ends. Otherwise it waits in 100 ms steps until m_SyncWait is 0, then passes the
+    ''' rebuild to the UI thread with BeginInvoke.
     ''' </summary>
     Private Sub m_Download_Complete(ByVal Success As Boolean) Handles m_Download.Complete
-        If m_Closing Or m_Closed Then
-            Application.ExitThread()
-        Else
+        If Not (m_Closing Or m_Closed) Then
             m_ThreadWaits = True
             While m_SyncWait > 0
                 Threading.Thread.Sleep(100)
             End While
             m_ThreadWaits = False
+            ' Returning ends m_Thread's routine, so the thread finishes; DownloadCompleteHandler
+            ' joins it.
             Me.BeginInvoke(New CompleteHandler(AddressOf DownloadCompleteHandler), New Object() {Success})
-            ' Ending the loop lets m_Thread finish, which DownloadCompleteHandler joins.
-            Application.ExitThread()
         End If
     End Sub
     ''' <summary>
@@ -775,6 +779,32 @@ Partial Public Class CBar
             Me.ResumeLayout()
             Threading.Interlocked.Decrement(m_SyncWait)
         End If
+    End Sub
+    ''' <summary>
+    ''' Starts a download of the bar's source on m_Thread, unless one is running already.
+    ''' m_Download_Complete and DownloadCompleteHandler finish it. A quotes bar hands on its
+    ''' symbols joined by "|".
+    ''' </summary>
+    Public Sub UpdateSource()
+        Dim I As Integer
+        Dim strSymbols() As String
+
+        If Not m_Idle Then Exit Sub
+        m_UpdateTimer.Stop()
+        m_Idle = False
+        m_MenuItems(6).Enabled = False
+        m_MenuItems(6).Text = "Updating..."
+        If m_Type = TYPE_QUOTES Then
+            ReDim strSymbols(m_Stocks.Count - 1)
+            For I = 0 To m_Stocks.Count - 1
+                strSymbols(I) = m_Stocks(I).Symbol
+            Next
+            m_Download.SetValues(String.Join("|", strSymbols), m_UserName, m_Password, m_Type)
+        Else
+            m_Download.SetValues(m_URL, m_UserName, m_Password, m_Type)
+        End If
+        m_Thread = New Threading.Thread(AddressOf m_Download.ThreadRoutine)
+        m_Thread.Start()
     End Sub
     Private Sub m_UpdateTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_UpdateTimer.Tick
         UpdateSource()
