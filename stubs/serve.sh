@@ -9,6 +9,9 @@ port="${WEB_PORT:-8080}"
 
 [ -f "$run/web.pid" ] && kill "$(cat "$run/web.pid")" 2>/dev/null || true
 [ -f "$run/dovecot.conf" ] && dovecot -c "$run/dovecot.conf" stop 2>/dev/null || true
+# Debian may have started its own dovecot on install; it would hold port 110.
+dovecot stop 2>/dev/null || true
+sleep 1
 rm -rf "$run"
 mkdir -p "$run/base" "$run/state" "$run/home/reader/Maildir/cur" "$run/home/reader/Maildir/tmp"
 cp -r "$stubs/dovecot/mail/new" "$run/home/reader/Maildir/"
