@@ -172,7 +172,9 @@ Public Class CDownload
                         strStocks(I2) = Encoding.Default.GetString(Net.DownloadData("http://finance.yahoo.com/q?s=" & strAr(I2) & "&d=e")).Trim(ControlChars.Cr, ControlChars.Lf)
                         I += 1
                     Catch ex As Exception
-
+                        ' A symbol whose page fails gets an empty page, which ParseStock leaves
+                        ' unpriced.
+                        strStocks(I2) = String.Empty
                     End Try
                 Next
 

@@ -44,4 +44,16 @@ Public Class QuotesTests
         Assert.Equal("Acme(ACME): ".Length, Labels(Bar)(1).Links(0).Start)
         Assert.Equal(GlobexMarked, Labels(Bar)(2).Links.Count = 1)
     End Sub
+
+    <Fact>
+    Public Sub SymbolWithoutAPageStaysUnpriced()
+        Serve(".", "quotes.txt", Encoding.ASCII.GetBytes("ACME 12.34 0.52" & vbLf))
+        Dim Bar As CBar = AddBar(CBar.TYPE_QUOTES, Nothing)
+        Bar.Stocks.Add("ACME", "Acme")
+        Bar.Stocks.Add("NOPE", "Nope")
+
+        Refresh(Bar)
+
+        Assert.Equal(New String() {"Acme(ACME): 12.34", "Nope(NOPE): 0"}, Titles(Bar))
+    End Sub
 End Class
