@@ -71,9 +71,14 @@ Public Module modGlobals
         If IsNothing(strCmd) = False AndAlso strCmd.Length > 0 Then
             Dim cmd As New Process
             Try
-                ' A URL or file path opens with the shell's default program. On any failure the
-                ' text goes to the clipboard, and True keeps it there after the program exits.
-                Diagnostics.Process.Start(strCmd)
+                ' A URL or file path opens with the shell's default program; Mono's shell cannot
+                ' open a URL, so on Unix the desktop's xdg-open does. On any failure the text goes
+                ' to the clipboard, and True keeps it there after the program exits.
+                If Environment.OSVersion.Platform = PlatformID.Unix Then
+                    Diagnostics.Process.Start("xdg-open", """" & strCmd & """")
+                Else
+                    Diagnostics.Process.Start(strCmd)
+                End If
             Catch
                 Clipboard.SetDataObject(strCmd, True)
                 MsgBox("Unable to open your browser. URL was copied to clipboard. You can paste it in your browser manually.")

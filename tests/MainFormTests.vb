@@ -1,0 +1,104 @@
+''' <summary>
+''' Jobs 8, 9, 14 and 15: the search bar and the tray menu of frmMain, loaded as the start loads it.
+''' </summary>
+Public Class MainFormTests
+    Inherits AppFolder
+
+    Private ReadOnly Main As New frmMain
+
+    Public Sub New()
+        Main.Show()
+        Launched()
+    End Sub
+
+    Public Overrides Sub Dispose()
+        g_Rows.Dispose()
+        Main.Dispose()
+        MyBase.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SearchBarOpensTheChosenEngineWithTheText()
+        Main.mnuSearchBar.PerformClick()
+        Assert.True(Main.cmbSearch.Visible)
+        Assert.Equal(Main.cmbSearch.Bottom, Main.pnlRows.Top)
+
+        Main.cmbSearch.Text = "rain"
+        Handler(Main, "cmbSearch_KeyDown", Main.cmbSearch, New KeyEventArgs(Keys.Enter))
+        Main.mnuSearch.MenuItems(0).PerformClick()
+        Main.cmbSearch.Text = " "
+        Handler(Main, "tlbSearch_ButtonClick", Main.tlbSearch, Nothing)
+
+        Assert.Equal(New String() {"http://www.encyclopedia.example/search?q=rain", "http://www.search.example/?q=rain"}, Launched())
+        Assert.True(Main.mnuSearch.MenuItems(0).Checked)
+        Assert.False(Main.mnuSearch.MenuItems(3).Checked)
+        Assert.Equal(New Object() {"rain", "rain"}, Main.cmbSearch.Items.Cast(Of Object)().ToArray())
+        Main.mnuSearchBar.PerformClick()
+        Assert.False(Main.cmbSearch.Visible)
+        Assert.Equal(0, Main.pnlRows.Top)
+    End Sub
+
+    <Fact>
+    Public Sub TrayMenuAlignsHidesHelpsAndExitSaves()
+        Main.mnuAlignBottom.PerformClick()
+        Assert.Equal(Screen.PrimaryScreen.Bounds.Bottom, Main.Bottom)
+        Assert.True(Main.mnuAlignBottom.Checked)
+        Main.mnuMinMax.PerformClick()
+        Assert.False(Main.Visible)
+        Assert.Equal("Show", Main.mnuMinMax.Text)
+        Main.mnuMinMax.PerformClick()
+        Assert.True(Main.Visible)
+        Main.mnuAlignTop.PerformClick()
+        Assert.Equal(0, Main.Top)
+        Main.mnuHelpPage.PerformClick()
+        Assert.Equal(New String() {"http://www.helpdesk.example"}, Launched())
+
+        g_UseBottom = True
+        Try
+            Main.mnuExit.PerformClick()
+        Finally
+            CBar.m_Closing = False
+            ' Application.Exit posts a quit message here; a loop of its own takes it, so that
+            ' later tests can show dialogs.
+            Using Spare As New Form
+                AddHandler Spare.Shown, Sub() Spare.Close()
+                Spare.ShowDialog()
+            End Using
+        End Try
+
+        Assert.Contains("<bottom>true</bottom>", File.ReadAllText(AppFile("settings.xml")))
+        Assert.Equal(0, g_Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionDialogSetsTheProxy()
+        Answer(Of frmConnection)(
+            Sub(Dialog)
+                Dialog.chkUseProxy.Checked = True
+                Dialog.txtProxyAddress.Text = "127.0.0.1"
+                Dialog.txtProxyPort.Text = "8081"
+                Dialog.cmdOK.PerformClick()
+            End Sub,
+            Sub() Main.mnuConnection.PerformClick())
+
+        Assert.True(g_UseProxy)
+        Assert.Equal(New Uri("http://127.0.0.1:8081"), CType(GlobalProxySelection.Select, WebProxy).Address)
+        SaveConfig()
+        Assert.Contains("<proxyport>8081</proxyport>", File.ReadAllText(AppFile("settings.xml")))
+        GlobalProxySelection.Select = GlobalProxySelection.GetEmptyWebProxy
+        g_UseProxy = False
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheVersionAndOpensItsLink()
+        Answer(Of frmAbout)(
+            Sub(Dialog)
+                Assert.Equal("version " & Application.ProductVersion, Dialog.lblVersion.Text)
+                Handler(Dialog, "lnkURL_LinkClicked", Dialog.lnkURL, Nothing)
+                Dialog.cmdOK.PerformClick()
+            End Sub,
+            Sub() Main.mnuAbout.PerformClick())
+
+        Assert.Equal(New String() {"http://www.headline-reader.example"}, Launched())
+    End Sub
+End Class
