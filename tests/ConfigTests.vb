@@ -14,7 +14,7 @@ Public Class ConfigTests
     End Sub
 
     Public Overrides Sub Dispose()
-        Config.Dispose()
+        Config.Close()
         g_Rows.Dispose()
         Main.Dispose()
         MyBase.Dispose()
