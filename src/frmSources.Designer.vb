@@ -410,7 +410,6 @@ Partial Class frmSources
         Me.txtWarning.Name = "txtWarning"
         Me.txtWarning.Size = New System.Drawing.Size(352, 14)
         Me.txtWarning.TabIndex = 8
-        Me.txtWarning.Text = "error"
         '
         'cmdEditSymbol
         '

@@ -87,7 +87,7 @@ Public Class SourcesTests
 
     ''' <summary>
     ''' A negative min becomes 0 and a max is raised to a cent above the min; a blank symbol adds
-    ''' no row.
+    ''' no row. The warning sound file stays as it was set.
     ''' </summary>
     <Fact>
     Public Sub SymbolsKeepTheirMinAndMaxRules()
@@ -103,7 +103,9 @@ Public Class SourcesTests
                         Dialog.cmdOK.PerformClick()
                     End Sub, Sub() Sources.cmdAddSymbol.PerformClick())
             End Sub
+        g_WarningFile = "/tmp/warning.wav"
         Edit(Sub(Sources)
+                 Assert.Equal("/tmp/warning.wav", Sources.txtWarning.Text)
                  Sources.tcSourceType.SelectedIndex = CBar.TYPE_QUOTES
                  Assert.False(Sources.cmdOK.Enabled)
                  Symbol("ACME", "-5", "")
@@ -121,5 +123,6 @@ Public Class SourcesTests
             Assert.Equal(10, .Stocks(1).Min)
             Assert.Equal(10.01, .Stocks(1).Max)
         End With
+        Assert.Equal("/tmp/warning.wav", g_WarningFile)
     End Sub
 End Class
