@@ -35,6 +35,17 @@ Public Class ActionTests
     End Sub
 
     <Fact>
+    Public Sub DoubleClickAndOpenInBrowserLaunchTheLink()
+        Launched()
+
+        Invoke(Bar, "Label_DoubleClick", Labels(Bar)(2), EventArgs.Empty)
+        GetType(CBar).GetField("m_PopedItem", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Bar, 1)
+        MenuItem(0).PerformClick()
+
+        Assert.Equal(New String() {"http://www.news.example/6", "http://www.news.example/5"}, Launched())
+    End Sub
+
+    <Fact>
     Public Sub AddToRepositoryAppendsTheItem()
         GetType(CBar).GetField("m_PopedItem", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Bar, 2)
 
