@@ -10,6 +10,7 @@ Public Class ActionTests
         Serve("www.news.example", "top.xml", Rss("First", "Second"))
         Bar = AddBar(CBar.TYPE_HEADLINES, "http://www.news.example/top.xml")
         Refresh(Bar)
+        Assert.Equal(New String() {"First", "Second"}, Titles(Bar))
     End Sub
 
     Private Function MenuItem(ByVal Index As Integer) As MenuItem
@@ -23,7 +24,7 @@ Public Class ActionTests
         Dim Label As LinkLabel = Labels(Bar)(2)
         g_UseBottom = AtBottom
 
-        Invoke(Bar, "Label_MouseEnter", Label, EventArgs.Empty)
+        Handler(Bar, "Label_MouseEnter", Label, EventArgs.Empty)
 
         Dim Tip As CSuperTip = CType(Member(Nothing, "m_Tip"), CSuperTip)
         Assert.Equal("Second", Tip.Title)
@@ -38,11 +39,11 @@ Public Class ActionTests
     Public Sub DoubleClickAndOpenInBrowserLaunchTheLink()
         Launched()
 
-        Invoke(Bar, "Label_DoubleClick", Labels(Bar)(2), EventArgs.Empty)
+        Handler(Bar, "Label_DoubleClick", Labels(Bar)(2), EventArgs.Empty)
+        Assert.Equal(New String() {"http://www.news.example/6"}, Launched())
         GetType(CBar).GetField("m_PopedItem", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Bar, 1)
         MenuItem(0).PerformClick()
-
-        Assert.Equal(New String() {"http://www.news.example/6", "http://www.news.example/5"}, Launched())
+        Assert.Equal(New String() {"http://www.news.example/5"}, Launched())
     End Sub
 
     <Fact>
@@ -85,11 +86,11 @@ Public Class ActionTests
         Dim Left As Integer = Label.Left
         Dim SecondLeft As Integer = Labels(Bar)(2).Left
 
-        Invoke(Bar, "Label_MouseDown", Label, New MouseEventArgs(MouseButtons.Left, 1, 50, 5, 0))
-        Invoke(Bar, "Label_MouseMove", Label, New MouseEventArgs(MouseButtons.Left, 0, 20, 5, 0))
+        Handler(Bar, "Label_MouseDown", Label, New MouseEventArgs(MouseButtons.Left, 1, 50, 5, 0))
+        Handler(Bar, "Label_MouseMove", Label, New MouseEventArgs(MouseButtons.Left, 0, 20, 5, 0))
         Application.DoEvents()
         Assert.Equal(Left - 30, Label.Left)
-        Invoke(Bar, "Label_MouseUp", Label, New MouseEventArgs(MouseButtons.Left, 1, 20, 5, 0))
+        Handler(Bar, "Label_MouseUp", Label, New MouseEventArgs(MouseButtons.Left, 1, 20, 5, 0))
 
         Assert.Equal(SecondLeft - 30, Labels(Bar)(2).Left)
     End Sub

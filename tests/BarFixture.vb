@@ -82,13 +82,6 @@ Public MustInherit Class BarFixture
         Return If(GetType(CBar).GetField(Name, Flags), GetType(CBar).GetField("_" & Name, Flags)).GetValue(Target)
     End Function
 
-    ''' <summary>
-    ''' Runs a private method of CBar, such as a label's event handler.
-    ''' </summary>
-    Protected Shared Sub Invoke(ByVal Bar As CBar, ByVal Name As String, ByVal ParamArray Args() As Object)
-        GetType(CBar).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Bar, Args)
-    End Sub
-
     Public Overrides Sub Dispose()
         MyBase.Dispose()
         Host.Dispose()

@@ -17,7 +17,7 @@ Public Class MailTests
         Assert.Equal("alice@mail.example", Bar.Items(1).URL)
         Assert.Equal("Date: Mon, 14 Dec 2026 10:15:00 +0000", Bar.Items(1).Time)
         Launched()
-        Invoke(Bar, "Label_DoubleClick", Labels(Bar)(1), EventArgs.Empty)
+        Handler(Bar, "Label_DoubleClick", Labels(Bar)(1), EventArgs.Empty)
         Assert.Equal(New String() {"mailto:alice@mail.example"}, Launched())
     End Sub
 
@@ -46,7 +46,7 @@ Public Class MailTests
         Finished.Start()
         GetType(CBar).GetField("m_Thread", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Bar, Finished)
 
-        Invoke(Bar, "DownloadCompleteHandler", True)
+        Handler(Bar, "DownloadCompleteHandler", True)
 
         Assert.Equal("<No Title>", Bar.Items(1).Title)
         Assert.Equal("Ann<ann@mail.example>", Bar.Items(1).URL)

@@ -59,9 +59,10 @@ Public Class MainFormTests
         Finally
             CBar.m_Closing = False
             ' Application.Exit posts a quit message here; a loop of its own takes it, so that
-            ' later tests can show dialogs.
-            Using Spare As New Form
-                AddHandler Spare.Shown, Sub() Spare.Close()
+            ' later tests can show dialogs. The timer ends the loop should none be waiting.
+            Using Spare As New Form, Timer As New Timer With {.Interval = 1000}
+                AddHandler Timer.Tick, Sub() Spare.Close()
+                Timer.Start()
                 Spare.ShowDialog()
             End Using
         End Try
