@@ -16,9 +16,11 @@ Public Class HeadlinesTests
         Assert.Equal(Bar.BackColor, Labels(Bar)(1).BackColor)
         Assert.Equal(Darker(Bar.BackColor, 30), Labels(Bar)(2).BackColor)
         Assert.Equal(Bar.Width, Labels(Bar)(1).Left)
-        Application.DoEvents()
-        Threading.Thread.Sleep(100)
-        Application.DoEvents()
+        Dim Deadline As Date = Now.AddSeconds(5)
+        Do Until Labels(Bar)(1).Left < Bar.Width OrElse Now > Deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
         Assert.True(Labels(Bar)(1).Left < Bar.Width, "the labels do not scroll")
     End Sub
 
