@@ -37,7 +37,7 @@ Public Class ActionTests
 
     <Fact>
     Public Sub DoubleClickAndOpenInBrowserLaunchTheLink()
-        Launched()
+        ForgetLaunches()
 
         Handler(Bar, "Label_DoubleClick", Labels(Bar)(2), EventArgs.Empty)
         Assert.Equal(New String() {"http://www.news.example/6"}, Launched())

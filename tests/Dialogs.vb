@@ -15,15 +15,23 @@ Public Module Dialogs
     End Sub
 
     ''' <summary>
-    ''' The URLs launched since the last call, waiting a moment for the launcher to write them.
+    ''' The URLs launched since the last call, waiting up to 5 s for the launcher to write one.
     ''' </summary>
     Public Function Launched() As String()
-        Threading.Thread.Sleep(300)
+        Dim Deadline As Date = Now.AddSeconds(5)
+        Do Until File.Exists(LaunchLog) OrElse Now > Deadline
+            Threading.Thread.Sleep(20)
+        Loop
+        Threading.Thread.Sleep(100)
         If Not File.Exists(LaunchLog) Then Return New String() {}
         Dim Lines As String() = File.ReadAllLines(LaunchLog)
         File.Delete(LaunchLog)
         Return Lines
     End Function
+
+    Public Sub ForgetLaunches()
+        File.Delete(LaunchLog)
+    End Sub
 
     ''' <summary>
     ''' Runs Action; when a form of type T is shown meanwhile (a modal dialog that Action opens),

@@ -16,7 +16,7 @@ Public Class MailTests
         Assert.Equal(New String() {"Lunch on Friday?", "Quarterly report", "Your order has shipped"}, Titles(Bar))
         Assert.Equal("alice@mail.example", Bar.Items(1).URL)
         Assert.Equal("Date: Mon, 14 Dec 2026 10:15:00 +0000", Bar.Items(1).Time)
-        Launched()
+        ForgetLaunches()
         Handler(Bar, "Label_DoubleClick", Labels(Bar)(1), EventArgs.Empty)
         Assert.Equal(New String() {"mailto:alice@mail.example"}, Launched())
     End Sub

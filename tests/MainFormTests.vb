@@ -8,7 +8,7 @@ Public Class MainFormTests
 
     Public Sub New()
         Main.Show()
-        Launched()
+        ForgetLaunches()
     End Sub
 
     Public Overrides Sub Dispose()
@@ -25,11 +25,13 @@ Public Class MainFormTests
 
         Main.cmbSearch.Text = "rain"
         Handler(Main, "cmbSearch_KeyDown", Main.cmbSearch, New KeyEventArgs(Keys.Enter))
+        Assert.Equal(New String() {"http://www.encyclopedia.example/search?q=rain"}, Launched())
         Main.mnuSearch.MenuItems(0).PerformClick()
+        Assert.Equal(New String() {"http://www.search.example/?q=rain"}, Launched())
         Main.cmbSearch.Text = " "
         Handler(Main, "tlbSearch_ButtonClick", Main.tlbSearch, Nothing)
+        Assert.Empty(Launched())
 
-        Assert.Equal(New String() {"http://www.encyclopedia.example/search?q=rain", "http://www.search.example/?q=rain"}, Launched())
         Assert.True(Main.mnuSearch.MenuItems(0).Checked)
         Assert.False(Main.mnuSearch.MenuItems(3).Checked)
         Assert.Equal(New Object() {"rain", "rain"}, Main.cmbSearch.Items.Cast(Of Object)().ToArray())

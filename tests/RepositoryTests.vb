@@ -9,7 +9,7 @@ Public Class RepositoryTests
         RepositoryAppend(0, "First", "http://www.news.example/1")
         RepositoryAppend(0, "Second", "http://www.news.example/2")
         RepositoryAppend(0, "Third", "http://www.news.example/3")
-        Launched()
+        ForgetLaunches()
 
         Using Dialog As New frmRepository
             Dialog.Show()
