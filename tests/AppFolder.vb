@@ -30,3 +30,26 @@ Public MustInherit Class AppFolder
         Next
     End Sub
 End Class
+
+''' <summary>
+''' frmMain loaded as the start loads it, with its bar's first download ended (a bar's source may
+''' change only then), and closed down as Exit does: the rows, then the form.
+''' </summary>
+Public MustInherit Class MainFixture
+    Inherits AppFolder
+
+    Protected ReadOnly Main As New frmMain
+
+    Protected Sub New()
+        Main.Show()
+        Do Until g_Rows(1).Bars(1).Idle
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    Public Overrides Sub Dispose()
+        g_Rows.Dispose()
+        Main.Dispose()
+        MyBase.Dispose()
+    End Sub
+End Class

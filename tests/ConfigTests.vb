@@ -2,21 +2,17 @@
 ''' Job 10: the Rows and bars dialog on the rows of frmMain, and the settings it saves.
 ''' </summary>
 Public Class ConfigTests
-    Inherits AppFolder
+    Inherits MainFixture
 
-    Private ReadOnly Main As New frmMain
     Private ReadOnly Config As New frmConfig
 
     Public Sub New()
-        Main.Show()
         Config.m_Owner = Main.pnlRows
         Config.Show()
     End Sub
 
     Public Overrides Sub Dispose()
         Config.Close()
-        g_Rows.Dispose()
-        Main.Dispose()
         MyBase.Dispose()
     End Sub
 

@@ -2,7 +2,7 @@
 ''' Job 13: the keywords dialog, opened from the tray menu of frmMain.
 ''' </summary>
 Public Class KeywordDialogTests
-    Inherits AppFolder
+    Inherits MainFixture
 
     Private Shared Sub Input(ByVal Text As String, ByVal Dialog As frmKeywords)
         Answer(Of frmInput)(
@@ -14,14 +14,8 @@ Public Class KeywordDialogTests
 
     <Fact>
     Public Sub KeywordsAreAddedTickedDeletedAndMarkedOnClose()
-        Dim Main As New frmMain
-        Main.Show()
+        Dim Bar As CBar = g_Rows(1).Bars(1)
         Try
-            Dim Bar As CBar = g_Rows(1).Bars(1)
-            Do Until Bar.Idle
-                Application.DoEvents()
-            Loop
-
             Answer(Of frmKeywords)(
                 Sub(Dialog)
                     Input("Download", Dialog)
@@ -48,8 +42,6 @@ Public Class KeywordDialogTests
         Finally
             g_Keywords.Clear()
             g_Notify = False
-            g_Rows.Dispose()
-            Main.Dispose()
         End Try
     End Sub
 End Class

@@ -2,19 +2,10 @@
 ''' Jobs 8, 9, 14 and 15: the search bar and the tray menu of frmMain, loaded as the start loads it.
 ''' </summary>
 Public Class MainFormTests
-    Inherits AppFolder
-
-    Private ReadOnly Main As New frmMain
+    Inherits MainFixture
 
     Public Sub New()
-        Main.Show()
         ForgetLaunches()
-    End Sub
-
-    Public Overrides Sub Dispose()
-        g_Rows.Dispose()
-        Main.Dispose()
-        MyBase.Dispose()
     End Sub
 
     <Fact>

@@ -3,23 +3,7 @@
 ''' the mail fields and stock symbols through frmSymbol.
 ''' </summary>
 Public Class SourcesTests
-    Inherits AppFolder
-
-    Private ReadOnly Main As New frmMain
-
-    Public Sub New()
-        Main.Show()
-        ' The bar's first download ends before its source may change.
-        Do Until g_Rows(1).Bars(1).Idle
-            Application.DoEvents()
-        Loop
-    End Sub
-
-    Public Overrides Sub Dispose()
-        g_Rows.Dispose()
-        Main.Dispose()
-        MyBase.Dispose()
-    End Sub
+    Inherits MainFixture
 
     ''' <summary>
     ''' Opens the dialog for bar 1 of row 1 as frmConfig does, and runs Reply in it.
