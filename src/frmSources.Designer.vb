@@ -358,17 +358,17 @@ Partial Class frmSources
         Me.tcSourceType.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tcSourceType.ItemSize = New System.Drawing.Size(44, 20)
+        Me.tcSourceType.Size = New System.Drawing.Size(424, 416)
         Me.tcSourceType.Controls.Add(Me.tcpNews)
         Me.tcSourceType.Controls.Add(Me.tcpMail)
         Me.tcSourceType.Controls.Add(Me.tcpStocks)
         Me.tcSourceType.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.tcSourceType.ImageList = Me.ImageList
-        Me.tcSourceType.ItemSize = New System.Drawing.Size(44, 20)
         Me.tcSourceType.Location = New System.Drawing.Point(8, 8)
         Me.tcSourceType.Name = "tcSourceType"
         Me.tcSourceType.SelectedIndex = 0
         Me.tcSourceType.ShowToolTips = True
-        Me.tcSourceType.Size = New System.Drawing.Size(424, 416)
         Me.tcSourceType.TabIndex = 0
         '
         'tcpStocks

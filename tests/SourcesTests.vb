@@ -24,6 +24,24 @@ Public Class SourcesTests
             End Sub, Button)
     End Sub
 
+    ''' <summary>
+    ''' The buttons anchored to the bottom of the News and Stocks tabs stay where they can be
+    ''' clicked: inside their page, and the symbol buttons above the warning sound row.
+    ''' </summary>
+    <Fact>
+    Public Sub TabButtonsLieInsideTheirPages()
+        Edit(Sub(Sources)
+                 For Each Button As Control In {Sources.cmdAdd, Sources.cmdEdit, Sources.cmdDelete, Sources.cmdExpand, Sources.cmdCollapse}
+                     Assert.True(Sources.tcpNews.ClientRectangle.Contains(Button.Bounds), Button.Name & " at " & Button.Bounds.ToString())
+                 Next
+                 Sources.tcSourceType.SelectedIndex = CBar.TYPE_QUOTES
+                 For Each Button As Control In {Sources.cmdAddSymbol, Sources.cmdEditSymbol, Sources.cmdDeleteSymbol}
+                     Assert.True(Sources.tcpStocks.ClientRectangle.Contains(Button.Bounds) AndAlso Button.Bottom <= Sources.txtWarning.Top, Button.Name & " at " & Button.Bounds.ToString())
+                 Next
+                 Sources.cmdCancel.PerformClick()
+             End Sub)
+    End Sub
+
     <Fact>
     Public Sub CustomFeedsAreAddedEditedDeletedAndChosen()
         Edit(Sub(Sources)
