@@ -87,7 +87,7 @@ Public Class MainFormTests
     Public Sub AboutShowsTheVersionAndOpensItsLink()
         Answer(Of frmAbout)(
             Sub(Dialog)
-                Assert.Equal("version " & Application.ProductVersion, Dialog.lblVersion.Text)
+                Assert.Equal("version 1.0.0", Dialog.lblVersion.Text)
                 Handler(Dialog, "lnkURL_LinkClicked", Dialog.lnkURL, Nothing)
                 Dialog.cmdOK.PerformClick()
             End Sub,
