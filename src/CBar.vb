@@ -982,6 +982,8 @@ Partial Public Class CBar
             If m_SuspendUpdate <> Value Then
                 m_SuspendUpdate = Value
                 m_MenuItems(4).Checked = m_SuspendUpdate
+                ' Suspending drops the update already scheduled.
+                If m_SuspendUpdate Then m_UpdateTimer.Stop()
                 ' Resuming updates while idle fetches at once.
                 If m_Idle And Not (m_SuspendUpdate Or m_Closing) Then UpdateSource()
             End If

@@ -61,16 +61,23 @@ Public Class ActionTests
 
     <Fact>
     Public Sub PauseSuspendAndUpdateNowFromTheMenu()
+        ' An update is already scheduled when the bar is suspended; it must not run.
+        Bar.UpdateSpeed = 100
+        Serve("www.news.example", "top.xml", Rss("Newer"))
         MenuItem(3).PerformClick()
         MenuItem(4).PerformClick()
         Assert.True(Bar.PauseScroll)
         Assert.True(Bar.SuspendUpdate)
         Dim Left As Integer = Labels(Bar)(1).Left
-        Threading.Thread.Sleep(100)
-        Application.DoEvents()
+        Dim Deadline As Date = Now.AddMilliseconds(500)
+        Do Until Now > Deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
         Assert.Equal(Left, Labels(Bar)(1).Left)
+        Assert.True(Bar.Idle)
+        Assert.Equal(New String() {"First", "Second"}, Titles(Bar))
 
-        Serve("www.news.example", "top.xml", Rss("Newer"))
         MenuItem(6).PerformClick()
         Assert.False(MenuItem(6).Enabled)
         Refresh(Bar)
