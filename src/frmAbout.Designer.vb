@@ -59,9 +59,9 @@ Partial Class frmAbout
         Me.Label1.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.Label1.Font = New System.Drawing.Font("Arial", 48.0!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.Label1.ForeColor = System.Drawing.Color.DarkSlateBlue
-        Me.Label1.Location = New System.Drawing.Point(49, 23)
+        Me.Label1.Location = New System.Drawing.Point(49, 14)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(193, 62)
+        Me.Label1.Size = New System.Drawing.Size(193, 74)
         Me.Label1.TabIndex = 2
         Me.Label1.Text = "Newz"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -73,7 +73,7 @@ Partial Class frmAbout
         Me.Label2.ForeColor = System.Drawing.Color.DarkSlateBlue
         Me.Label2.Location = New System.Drawing.Point(177, 75)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(192, 64)
+        Me.Label2.Size = New System.Drawing.Size(192, 74)
         Me.Label2.TabIndex = 3
         Me.Label2.Text = "Crawl"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft

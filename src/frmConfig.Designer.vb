@@ -267,7 +267,7 @@ Partial Class frmConfig
         '
         Me.Label8.Location = New System.Drawing.Point(8, 56)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(112, 13)
+        Me.Label8.Size = New System.Drawing.Size(112, 16)
         Me.Label8.TabIndex = 50
         Me.Label8.Text = "Scroll interval (ms):"
         '

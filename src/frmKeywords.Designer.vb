@@ -119,7 +119,7 @@ Partial Class frmKeywords
         'cmdBrowse
         '
         Me.cmdBrowse.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.cmdBrowse.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.cmdBrowse.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.cmdBrowse.Location = New System.Drawing.Point(336, 275)
         Me.cmdBrowse.Name = "cmdBrowse"
         Me.cmdBrowse.Size = New System.Drawing.Size(24, 16)

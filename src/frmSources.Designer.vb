@@ -138,7 +138,7 @@ Partial Class frmSources
         Me.lblStat1.ForeColor = System.Drawing.SystemColors.GrayText
         Me.lblStat1.Location = New System.Drawing.Point(16, 432)
         Me.lblStat1.Name = "lblStat1"
-        Me.lblStat1.Size = New System.Drawing.Size(200, 10)
+        Me.lblStat1.Size = New System.Drawing.Size(200, 12)
         Me.lblStat1.TabIndex = 2
         Me.lblStat1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
@@ -391,7 +391,7 @@ Partial Class frmSources
         'cmdBrowse
         '
         Me.cmdBrowse.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.cmdBrowse.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.cmdBrowse.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.cmdBrowse.Location = New System.Drawing.Point(384, 359)
         Me.cmdBrowse.Name = "cmdBrowse"
         Me.cmdBrowse.Size = New System.Drawing.Size(24, 16)
@@ -508,7 +508,7 @@ Partial Class frmSources
         Me.lblStat2.ForeColor = System.Drawing.SystemColors.GrayText
         Me.lblStat2.Location = New System.Drawing.Point(16, 444)
         Me.lblStat2.Name = "lblStat2"
-        Me.lblStat2.Size = New System.Drawing.Size(200, 10)
+        Me.lblStat2.Size = New System.Drawing.Size(200, 12)
         Me.lblStat2.TabIndex = 3
         Me.lblStat2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
