@@ -388,7 +388,7 @@ Partial Public Class CBar
                                     ' The link starts after ": ". Example: in "ABC(X): 12.50" the
                                     ' colon is at 1-based 7, so the link starts at 0-based 8, the
                                     ' "1".
-                                    objTemp.Links.Add(I + 1, objTemp.Text.Length - I + 1)
+                                    objTemp.Links.Add(I + 1, objTemp.Text.Length - I - 1)
                                 End If
                             End If
                             objStock = Nothing
@@ -431,6 +431,8 @@ Partial Public Class CBar
         m_ScrollTimer.Stop()
         Me.SuspendLayout()
         m_PopedItem = 0
+        ' A drag that began after the download thread stopped waiting gives back its busy count.
+        If m_InDrag Then Threading.Interlocked.Decrement(m_SyncWait)
         m_InDrag = False
         m_WritingData = True
         EraseItems()
@@ -853,6 +855,7 @@ Partial Public Class CBar
                 ' Widths are remeasured for the new font, plus 2 px.
                 objLabel.Width = objGfx.MeasureString(objLabel.Text, Value).Width + 2
             Next
+            objGfx.Dispose()
             Me.ResumeLayout()
         End Set
     End Property

@@ -33,14 +33,14 @@ Public Class CDownload
 
     ' Detect encoding of an XML Document
     Private Function DetectEncoding(ByVal strHeader As String) As String
-        ' Takes the value of encoding="..." from the XML declaration. Only a double-quoted value
-        ' matches. With no match, the system default code page is used.
+        ' Takes the value of encoding="..." or encoding='...' from the XML declaration. With no
+        ' match, UTF-8 is used, as XML requires of a document that declares no encoding.
         Dim objMatch As Match = Regex.Match(strHeader, _
-                "encoding\s*=\s*""(?<1>[^""]*)", RegexOptions.IgnoreCase)
+                "encoding\s*=\s*[""'](?<1>[^""']*)", RegexOptions.IgnoreCase)
         If objMatch.Success Then
             Return objMatch.Result("$1").Trim
         End If
-        Return Encoding.Default.WebName
+        Return Encoding.UTF8.WebName
     End Function
 
     Public Sub SetValues(ByVal URL As String, ByVal Username As String, ByVal Password As String, ByVal SrcType As Integer)
@@ -111,13 +111,15 @@ Public Class CDownload
                             ' Get remote data with the correct encoding
                             strAd = Encoder.GetString(Net.DownloadData("http://www.feeds.example/rss.xml")).Trim
                         Catch ex As Exception
+                            StrRdr.Close()
                         End Try
                     End If
 
                     Net.Dispose()
                     RaiseEvent Complete(True)
-                Catch ex As WebException
+                Catch ex As Exception
                     strError = ex.Message
+                    If Not IsNothing(StrRdr) Then StrRdr.Close()
                     Net.Dispose()
                     RaiseEvent Complete(False)
                 End Try

@@ -29,7 +29,9 @@ Public Class CLabels
             .Height = Height
             ' The width is the measured text width plus 2 pixels. CreateGraphics forces the
             ' label's handle to be created.
-            .Width = .CreateGraphics.MeasureString(Text, Font).Width + 2
+            Using Gfx As Graphics = .CreateGraphics()
+                .Width = Gfx.MeasureString(Text, Font).Width + 2
+            End Using
             ' Alternates the backgrounds. A label added when the count is even keeps BackColor,
             ' and every other one gets Darker(BackColor, 30).
             .BackColor = CType(IIf(List.Count Mod 2 = 0, BackColor, Darker(BackColor, 30)), Color)

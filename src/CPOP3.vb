@@ -20,6 +20,8 @@ Public Class CPOP3
         While True
             Number = NetStream.Read(MyReadBuffer, 0, 1)
             If Not Number = 1 Then Exit While
+            ' A line longer than the buffer doubles it.
+            If intI > MyCompleteMessage.GetUpperBound(0) Then ReDim Preserve MyCompleteMessage(intI * 2)
             MyCompleteMessage(intI) = MyReadBuffer(0)
             intI += 1
             If MyReadBuffer(0) = 10 Then Exit While
@@ -80,6 +82,7 @@ Public Class CPOP3
 
         'End the session
         NewMessage = SendData("QUIT" & ControlChars.CrLf)
+        Client.Close()
 
         'Check response
         If Not NewMessage.Substring(0, 3) = "+OK" Then
@@ -93,6 +96,11 @@ Public Class CPOP3
         'Delete the message
         NewMessage = SendData("DELE " & MsgNumber & ControlChars.CrLf)
 
+        'Check response
+        If Not NewMessage.Substring(0, 3) = "+OK" Then
+            Throw New ApplicationException(NewMessage)
+        End If
+        Return NewMessage
     End Function
 
     Public Function ListMessages() As Collection
@@ -135,6 +143,10 @@ Public Class CPOP3
         While True
             NewMessage = Read()
             If NewMessage = "." & ControlChars.CrLf Then Return Message
+            ' The stream ended before the terminating dot.
+            If NewMessage.Length = 0 Then Throw New ApplicationException("The server closed the connection")
+            ' A leading dot was doubled by the server.
+            If NewMessage.StartsWith(".") Then NewMessage = NewMessage.Substring(1)
 
             ' Header lines are matched only before the first empty line, case-sensitively and at
             ' the line start. Body lines keep their CRLF.

@@ -25,9 +25,11 @@ Public Class CSuperTip
     Private Sub AdjustHeight()
         ' Height is the header plus the footer plus 8 pixels of padding plus the wrapped
         ' description, capped at 400. The description wraps at 392, which is the 400 width less 4
-        ' on each side. For example, 24 + 17 + 8 + 30 = 79. Only the Description setter calls
-        ' this.
-        Height = CInt(Math.Min(400, m_TitleHeight + m_FooterHeight + 8 + CreateGraphics.MeasureString(m_Description, m_Font, 392).Height))
+        ' on each side. For example, 24 + 17 + 8 + 30 = 79. The Description setter and the
+        ' constructor that takes the texts call this.
+        Using Gfx As Graphics = CreateGraphics()
+            Height = CInt(Math.Min(400, m_TitleHeight + m_FooterHeight + 8 + Gfx.MeasureString(m_Description, m_Font, 392).Height))
+        End Using
     End Sub
 
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
@@ -92,7 +94,7 @@ Public Class CSuperTip
             e.Graphics.FillRectangle( _
                   New Drawing2D.LinearGradientBrush( _
                         New PointF(0, Height - m_FooterHeight + 1), _
-                        New PointF(Width, m_FooterHeight), _
+                        New PointF(Width, Height), _
                         Color.FromArgb(-1), _
                         Color.FromArgb(-986896) _
                   ), _
@@ -143,6 +145,7 @@ Public Class CSuperTip
         m_Description = Description
         m_Time = Time
         Width = 400
+        AdjustHeight()
     End Sub
 
     Sub New(ByVal Left As Integer, ByVal Top As Integer, ByVal Width As Integer, ByVal Height As Integer)
@@ -188,9 +191,9 @@ Public Class CSuperTip
 
     Private Sub CSuperTip_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
         Dim currentScreen As Screen = Screen.FromControl(Me)
-        ' This pulls the tip left so its right edge stays within the screen width. For example,
-        ' Right = 1300 on a 1280-wide screen moves Left by 20. Moving Left raises this event
-        ' again, but then the test is false.
-        If Right > currentScreen.Bounds.Width Then Left -= Right - currentScreen.Bounds.Width
+        ' This pulls the tip left so its right edge stays within the screen's right edge. For
+        ' example, Right = 1300 on a 1280-wide screen moves Left by 20. Moving Left raises this
+        ' event again, but then the test is false.
+        If Right > currentScreen.Bounds.Right Then Left -= Right - currentScreen.Bounds.Right
     End Sub
 End Class

@@ -33,6 +33,9 @@ Public Class ActionTests
         Dim LabelTop As Integer = Label.PointToScreen(Point.Empty).Y
         Assert.Equal(If(AtBottom, LabelTop - Tip.Height, LabelTop + Label.Height), Tip.Top)
         g_UseBottom = False
+        Using Made As New CSuperTip(Tip.Title, Tip.Description, Tip.Time)
+            Assert.Equal(Tip.Height, Made.Height)
+        End Using
     End Sub
 
     <Fact>
@@ -100,6 +103,20 @@ Public Class ActionTests
         Handler(Bar, "Label_MouseUp", Label, New MouseEventArgs(MouseButtons.Left, 1, 20, 5, 0))
 
         Assert.Equal(SecondLeft - 30, Labels(Bar)(2).Left)
+    End Sub
+
+    ''' <summary>
+    ''' The button goes down after the download thread stopped waiting and before the rebuild ran.
+    ''' </summary>
+    <Fact>
+    Public Sub RebuildDuringADragLeavesTheNextDownloadFree()
+        Handler(Bar, "Label_MouseDown", Labels(Bar)(1), New MouseEventArgs(MouseButtons.Left, 1, 50, 5, 0))
+        Handler(Bar, "DownloadCompleteHandler", True)
+        Serve("www.news.example", "top.xml", Rss("Later"))
+
+        Refresh(Bar)
+
+        Assert.Equal(New String() {"Later"}, Titles(Bar))
     End Sub
 
     <Fact>

@@ -42,6 +42,7 @@ Public Class HeadlinesTests
     <Theory>
     <InlineData("<?xml version=""1.0""?><rss><channel><title>Empty</title></channel></rss>", "No items to display")>
     <InlineData("<rss><channel><item>", "Error: incorrect data")>
+    <InlineData("<?xml version=""1.0"" encoding=""x-unknown""?><rss />", "Error: download failed")>
     <InlineData(Nothing, "Error: download failed")>
     Public Sub PlaceholdersForEmptyMalformedAndFailedFeeds(ByVal Feed As String, ByVal Shown As String)
         If Feed IsNot Nothing Then Serve("www.news.example", "top.xml", Encoding.UTF8.GetBytes(Feed))
@@ -53,10 +54,15 @@ Public Class HeadlinesTests
         If Feed Is Nothing Then Assert.Contains("404", Bar.Items(1).Description)
     End Sub
 
-    <Fact>
-    Public Sub EncodingComesFromTheXmlProlog()
-        Dim Latin1 As Encoding = Encoding.GetEncoding("ISO-8859-1")
-        Serve("www.news.example", "top.xml", Latin1.GetBytes("<?xml version=""1.0"" encoding=""ISO-8859-1""?><rss><channel><item><title>Caf" & ChrW(233) & " cr" & ChrW(232) & "me</title></item></channel></rss>"))
+    ''' <summary>
+    ''' A prolog without an encoding means UTF-8.
+    ''' </summary>
+    <Theory>
+    <InlineData("<?xml version=""1.0"" encoding=""ISO-8859-1""?>", "ISO-8859-1")>
+    <InlineData("<?xml version='1.0' encoding='ISO-8859-1'?>", "ISO-8859-1")>
+    <InlineData("<?xml version=""1.0""?>", "UTF-8")>
+    Public Sub EncodingComesFromTheXmlProlog(ByVal Prolog As String, ByVal Written As String)
+        Serve("www.news.example", "top.xml", Encoding.GetEncoding(Written).GetBytes(Prolog & "<rss><channel><item><title>Caf" & ChrW(233) & " cr" & ChrW(232) & "me</title></item></channel></rss>"))
         Dim Bar As CBar = AddBar(CBar.TYPE_HEADLINES, "http://www.news.example/top.xml")
 
         Refresh(Bar)

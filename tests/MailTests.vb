@@ -53,6 +53,37 @@ Public Class MailTests
     End Sub
 
     ''' <summary>
+    ''' A server on 127.0.0.2 that lists one message and closes the connection in the middle of it.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionClosedDuringAMessageFailsTheDownload()
+        Dim Server As New TcpListener(IPAddress.Parse("127.0.0.2"), 110)
+        Server.Start()
+        Dim Peer As New Threading.Thread(
+            Sub()
+                Using Client As TcpClient = Server.AcceptTcpClient()
+                    Dim Reader As New StreamReader(Client.GetStream(), Encoding.ASCII)
+                    Dim Writer As New StreamWriter(Client.GetStream(), Encoding.ASCII) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    Writer.WriteLine("+OK")
+                    For Each Reply As String In {"+OK", "+OK", "+OK" & vbCrLf & "1 40" & vbCrLf & ".", "+OK" & vbCrLf & "Subject: Cut off"}
+                        Reader.ReadLine()
+                        Writer.WriteLine(Reply)
+                    Next
+                End Using
+            End Sub)
+        Peer.Start()
+        Dim Bar As CBar = AddBar(CBar.TYPE_AUTHENTICATED, "127.0.0.2")
+        Try
+            Refresh(Bar)
+        Finally
+            Server.Stop()
+        End Try
+
+        Assert.Equal(New String() {"Error: download failed"}, Titles(Bar))
+        Assert.Equal("The server closed the connection", Bar.Items(1).Description)
+    End Sub
+
+    ''' <summary>
     ''' A server on 127.0.0.2 (dovecot holds port 110 of 127.0.0.1) that answers +OK until the
     ''' step RefuseAt (0 the greeting, 1 USER, 2 PASS), which it answers with -ERR.
     ''' </summary>
