@@ -41,13 +41,13 @@ Partial Public Class frmConfig
 
     ''' <summary>
     ''' Walks Index - 1 siblings from the first node, so Index 1 gives the first node and Index 0 or
-    ''' less also gives it. An index past the end gives Nothing. Parent must hold at least one node.
+    ''' less also gives it. An index past the end, or an empty Parent, gives Nothing.
     ''' </summary>
     Private Function GetNode(ByVal Parent As TreeNodeCollection, ByVal Index As Integer) As TreeNode
         Dim NBar As TreeNode
         Dim i As Integer
 
-        NBar = Parent.Item(0)
+        If Parent.Count > 0 Then NBar = Parent.Item(0)
         For i = 1 To Index - 1
             If IsNothing(NBar) Then
                 Exit For
@@ -473,7 +473,8 @@ Partial Public Class frmConfig
         SourceNode = CType(e.Data.GetData(GetType(TreeNode)), TreeNode)
         If (Not IsNothing(DestNode)) Then
             If IsNothing(DestNode.Parent) Then
-                If (SourceNode.Parent Is DestNode) Then
+                ' Data dragged in from outside the tree holds no node and cannot be dropped.
+                If IsNothing(SourceNode) OrElse (SourceNode.Parent Is DestNode) Then
                     e.Effect = DragDropEffects.None
                 Else
                     e.Effect = DragDropEffects.Move

@@ -1,13 +1,13 @@
 Public Class frmConnection
 
     ''' <summary>
-    ''' Integer.Parse throws unless the port box holds a whole number, even when the proxy is
-    ''' unchecked.
+    ''' The port is kept unless the port box holds a whole number.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        Dim Port As Integer
         g_UseProxy = chkUseProxy.Checked
         g_ProxyServer = txtProxyAddress.Text
-        g_ProxyPort = Integer.Parse(txtProxyPort.Text)
+        If Integer.TryParse(txtProxyPort.Text, Port) Then g_ProxyPort = Port
         If g_UseProxy Then
             ' Replaces the default proxy for every later web request in the process.
             Net.GlobalProxySelection.Select = New Net.WebProxy(g_ProxyServer, g_ProxyPort)

@@ -22,6 +22,8 @@ Public Class frmKeywords
             ' indexes.
             clbKeywords.Items.Add(KWS.Keyword, KWS.Active)
         Next
+        ' Adding a checked row raises ItemCheck, which is no change.
+        bDirty = False
         chkNotify.Checked = g_Notify
         txtSound.Enabled = chkNotify.Checked
         txtSound.Text = g_NotifyFile

@@ -215,7 +215,7 @@ Public Class frmMain
                 screenRC.top = screenRC.bottom - Height
                 screenRC = AdjustAppBar(ABM_SETPOS, ABE_BOTTOM, screenRC)
             Else
-                screenRC = AdjustAppBar(ABM_QUERYPOS, ABE_BOTTOM, screenRC)
+                screenRC = AdjustAppBar(ABM_QUERYPOS, ABE_TOP, screenRC)
                 screenRC.bottom = screenRC.top + Height
                 screenRC = AdjustAppBar(ABM_SETPOS, ABE_TOP, screenRC)
             End If
@@ -391,9 +391,9 @@ Public Class frmMain
 
     Private Sub tlbSearch_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbSearch.ButtonClick
         If cmbSearch.Text.Trim.Length > 0 Then
-            ' "$$$" in the URL is replaced by the typed text; blank text does nothing, and each
-            ' search is added to the top of the history.
-            Launch(Replace(m_SearchURL(m_SearchIndex), "$$$", cmbSearch.Text))
+            ' "$$$" in the URL is replaced by the typed text, escaped for a URL; blank text does
+            ' nothing, and each search is added to the top of the history.
+            Launch(Replace(m_SearchURL(m_SearchIndex), "$$$", Uri.EscapeDataString(cmbSearch.Text)))
 
             cmbSearch.Items.Insert(0, cmbSearch.Text)
             cmbSearch.SelectAll()

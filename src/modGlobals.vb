@@ -148,7 +148,7 @@ Public Module modGlobals
         Try
 
             'Save the current view state
-            xmlWriter = New XmlTextWriter(Path.Combine(Application.StartupPath, "settings.xml"), System.Text.Encoding.Default)
+            xmlWriter = New XmlTextWriter(Path.Combine(Application.StartupPath, "settings.xml"), System.Text.Encoding.UTF8)
             With xmlWriter
 
                 'Initialize
@@ -276,7 +276,7 @@ Public Module modGlobals
                                 ' Bold plus Italic is stored as 3.
                                 .Font = New Font( _
                                     strFontName, _
-                                    LimitVal(ItemToVal(xmlBars("fontsize")), 6, 24), _
+                                    CSng(Math.Min(Math.Max(Val(Replace(ItemToStr(xmlBars("fontsize")), ",", ".")), 6), 24)), _
                                     CType(ItemToVal(xmlBars("fontstyle")), FontStyle))
                                 .Type = ItemToVal(xmlBars("type"))
                                 ' Only types 0 to 2 are kept, and any other value turns the bar

@@ -25,6 +25,10 @@ Public Class ConfigTests
         Config.cmdAddRow.PerformClick()
         Assert.Equal(2, g_Rows.Count)
         Assert.Equal(30, g_Rows(2).Top)
+        ' The new row has no bar, so selecting its first bar clears the selection.
+        Config.SelectItem(2, 1)
+        Assert.Null(Tree.SelectedNode)
+        Tree.SelectedNode = Tree.Nodes(1)
 
         ' A new bar opens the data source dialog, where a predefined feed is chosen.
         Answer(Of frmSources)(
@@ -47,6 +51,9 @@ Public Class ConfigTests
         ' The first row's bar is dragged onto the second row.
         Dim Target As Rectangle = Tree.Nodes(1).Bounds
         Dim Drop As Point = Tree.PointToScreen(New Point(Target.X + 2, Target.Y + 2))
+        Dim Outside As New DragEventArgs(New DataObject(DataFormats.Text, "text"), 0, Drop.X, Drop.Y, DragDropEffects.All, DragDropEffects.Move)
+        Handler(Config, "tvwBars_DragOver", Tree, Outside)
+        Assert.Equal(DragDropEffects.None, Outside.Effect)
         Handler(Config, "tvwBars_DragDrop", Tree, New DragEventArgs(New DataObject(Tree.Nodes(0).Nodes(0)), 0, Drop.X, Drop.Y, DragDropEffects.Move, DragDropEffects.Move))
         Assert.Equal(0, g_Rows(1).Bars.Count)
         Assert.Equal(New String() {"World", "Top stories"}, g_Rows(2).Bars.Cast(Of CBar)().Select(Function(B) B.Title).ToArray())

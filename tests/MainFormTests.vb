@@ -79,8 +79,17 @@ Public Class MainFormTests
         Assert.Equal(New Uri("http://127.0.0.1:8081"), CType(GlobalProxySelection.Select, WebProxy).Address)
         SaveConfig()
         Assert.Contains("<proxyport>8081</proxyport>", File.ReadAllText(AppFile("settings.xml")))
-        GlobalProxySelection.Select = GlobalProxySelection.GetEmptyWebProxy
-        g_UseProxy = False
+
+        ' With the proxy off and the port box emptied, the port stays.
+        Answer(Of frmConnection)(
+            Sub(Dialog)
+                Dialog.chkUseProxy.Checked = False
+                Dialog.txtProxyPort.Text = ""
+                Dialog.cmdOK.PerformClick()
+            End Sub,
+            Sub() Main.mnuConnection.PerformClick())
+        Assert.False(g_UseProxy)
+        Assert.Equal(8081, g_ProxyPort)
     End Sub
 
     <Fact>

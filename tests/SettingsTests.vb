@@ -16,13 +16,13 @@ Public Class SettingsTests
     Public Sub SaveThenLoadKeepsRowsBarsStocksAndKeywords()
         g_Rows = New CRows
         g_Keywords.Clear()
-        g_Keywords.Add("storm", False)
+        g_Keywords.Add("temp" & ChrW(234) & "te", False)
         Dim Row As CRow = g_Rows.Add(Owner, 0, 25)
         Row.Title = "Quotes"
         Dim Bar As CBar = Row.Bars.Add(Owner, 40, 120000, 0, 0, 10, 25)
         Bar.Type = CBar.TYPE_QUOTES
         Bar.Title = "Stocks"
-        Bar.Font = New Font("Arial", 9, FontStyle.Bold Or FontStyle.Italic)
+        Bar.Font = New Font("Arial", 8.25, FontStyle.Bold Or FontStyle.Italic)
         With Bar.Stocks.Add("ACME", "Acme")
             .Min = 1.5
             .Max = 20
@@ -37,12 +37,13 @@ Public Class SettingsTests
         LoadView()
         LoadConfig(Owner)
 
-        Assert.Equal("storm", g_Keywords(0).Keyword)
+        Assert.Equal("temp" & ChrW(234) & "te", g_Keywords(0).Keyword)
         Assert.False(g_Keywords(0).Active)
         Assert.Equal(25, g_Rows(1).Height)
         With g_Rows(1).Bars(1)
             Assert.Equal("Stocks", .Title)
             Assert.Equal(FontStyle.Bold Or FontStyle.Italic, .Font.Style)
+            Assert.Equal(8.25F, .Font.Size)
             Assert.Equal(120000, .UpdateSpeed)
             Assert.Equal(1.5, .Stocks(0).Min)
             Assert.Equal(20, .Stocks(0).Max)
