@@ -117,7 +117,9 @@ Public Class CDownload
 
                     Net.Dispose()
                     RaiseEvent Complete(True)
-                Catch ex As Exception
+                Catch ex As Exception When TypeOf ex Is WebException OrElse TypeOf ex Is IOException OrElse TypeOf ex Is ArgumentException
+                    ' A failed request, a failed read and an unknown encoding name end here; what the
+                    ' Complete handlers throw does not.
                     strError = ex.Message
                     If Not IsNothing(StrRdr) Then StrRdr.Close()
                     Net.Dispose()
