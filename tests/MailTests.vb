@@ -53,30 +53,40 @@ Public Class MailTests
     End Sub
 
     ''' <summary>
-    ''' A server on 127.0.0.2 that lists one message and closes the connection in the middle of it.
+    ''' A POP3 server on 127.0.0.2 (dovecot holds port 110 of 127.0.0.1) that takes one connection
+    ''' and answers it with Talk; the caller stops it.
     ''' </summary>
-    <Fact>
-    Public Sub ConnectionClosedDuringAMessageFailsTheDownload()
-        Dim Server As New TcpListener(IPAddress.Parse("127.0.0.2"), 110)
-        Server.Start()
+    Private Shared Function Server(ByVal Talk As Action(Of StreamReader, StreamWriter)) As TcpListener
+        Dim Listener As New TcpListener(IPAddress.Parse("127.0.0.2"), 110)
+        Listener.Start()
         Dim Peer As New Threading.Thread(
             Sub()
-                Using Client As TcpClient = Server.AcceptTcpClient()
-                    Dim Reader As New StreamReader(Client.GetStream(), Encoding.ASCII)
-                    Dim Writer As New StreamWriter(Client.GetStream(), Encoding.ASCII) With {.AutoFlush = True, .NewLine = vbCrLf}
-                    Writer.WriteLine("+OK")
-                    For Each Reply As String In {"+OK", "+OK", "+OK" & vbCrLf & "1 40" & vbCrLf & ".", "+OK" & vbCrLf & "Subject: Cut off"}
-                        Reader.ReadLine()
-                        Writer.WriteLine(Reply)
-                    Next
+                Using Client As TcpClient = Listener.AcceptTcpClient()
+                    Talk(New StreamReader(Client.GetStream(), Encoding.ASCII), New StreamWriter(Client.GetStream(), Encoding.ASCII) With {.AutoFlush = True, .NewLine = vbCrLf})
                 End Using
             End Sub)
         Peer.Start()
+        Return Listener
+    End Function
+
+    ''' <summary>
+    ''' The server lists one message and closes the connection in the middle of it.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionClosedDuringAMessageFailsTheDownload()
+        Dim Peer As TcpListener = Server(
+            Sub(Reader, Writer)
+                Writer.WriteLine("+OK")
+                For Each Reply As String In {"+OK", "+OK", "+OK" & vbCrLf & "1 40" & vbCrLf & ".", "+OK" & vbCrLf & "Subject: Cut off"}
+                    Reader.ReadLine()
+                    Writer.WriteLine(Reply)
+                Next
+            End Sub)
         Dim Bar As CBar = AddBar(CBar.TYPE_AUTHENTICATED, "127.0.0.2")
         Try
             Refresh(Bar)
         Finally
-            Server.Stop()
+            Peer.Stop()
         End Try
 
         Assert.Equal(New String() {"Error: download failed"}, Titles(Bar))
@@ -84,34 +94,27 @@ Public Class MailTests
     End Sub
 
     ''' <summary>
-    ''' A server on 127.0.0.2 (dovecot holds port 110 of 127.0.0.1) that answers +OK until the
-    ''' step RefuseAt (0 the greeting, 1 USER, 2 PASS), which it answers with -ERR.
+    ''' The server answers +OK until the step RefuseAt (0 the greeting, 1 USER, 2 PASS), which it
+    ''' answers with -ERR.
     ''' </summary>
     <Theory>
     <InlineData(0)>
     <InlineData(1)>
     <InlineData(2)>
     Public Sub ConnectThrowsTheReplyThatIsNotOk(ByVal RefuseAt As Integer)
-        Dim Server As New TcpListener(IPAddress.Parse("127.0.0.2"), 110)
-        Server.Start()
-        Dim Peer As New Threading.Thread(
-            Sub()
-                Using Client As TcpClient = Server.AcceptTcpClient()
-                    Dim Reader As New StreamReader(Client.GetStream(), Encoding.ASCII)
-                    Dim Writer As New StreamWriter(Client.GetStream(), Encoding.ASCII) With {.AutoFlush = True, .NewLine = vbCrLf}
-                    For Stage As Integer = 0 To RefuseAt
-                        If Stage > 0 Then Reader.ReadLine()
-                        Writer.WriteLine(If(Stage = RefuseAt, "-ERR refused at " & Stage, "+OK"))
-                    Next
-                    Reader.ReadLine()
-                End Using
+        Dim Peer As TcpListener = Server(
+            Sub(Reader, Writer)
+                For Stage As Integer = 0 To RefuseAt
+                    If Stage > 0 Then Reader.ReadLine()
+                    Writer.WriteLine(If(Stage = RefuseAt, "-ERR refused at " & Stage, "+OK"))
+                Next
+                Reader.ReadLine()
             End Sub)
-        Peer.Start()
         Try
             Dim Refusal As ApplicationException = Assert.Throws(Of ApplicationException)(Sub() Call New CPOP3().Connect("127.0.0.2", "reader", "secret"))
             Assert.StartsWith("-ERR refused at " & RefuseAt, Refusal.Message)
         Finally
-            Server.Stop()
+            Peer.Stop()
         End Try
     End Sub
 End Class
