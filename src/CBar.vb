@@ -167,7 +167,7 @@ Partial Public Class CBar
 
         objDoc = New XmlDocument()
         Select Case m_Type
-            Case 0
+            Case TYPE_HEADLINES
                 Try
                     objDoc.LoadXml(m_Download.strFile)
                     m_Download.strFile = Nothing
@@ -250,7 +250,7 @@ Partial Public Class CBar
                     End Try
                 End If
                 Return True
-            Case 1
+            Case TYPE_AUTHENTICATED
                 Try
                     For Each objMsg In m_Download.colMail
                         objItem = m_Items.Add(Nothing, Nothing, Nothing, Nothing, -1)
@@ -279,7 +279,7 @@ Partial Public Class CBar
                 Catch
                     Return False
                 End Try
-            Case 2
+            Case TYPE_QUOTES
                 ' m_Stocks and strStocks are parallel 0-based arrays; label tags are 1-based, so
                 ' later lookups use Tag - 1.
                 For I = 0 To m_Stocks.Count - 1
@@ -342,7 +342,7 @@ Partial Public Class CBar
             Threading.Interlocked.Increment(m_SyncWait)
             If PauseLayout Then Me.SuspendLayout()
             Select Case m_Type
-                Case 0, 1
+                Case TYPE_HEADLINES, TYPE_AUTHENTICATED
                     For Each objTemp In m_Labels
                         ' Reset the keyword links for each item
                         objTemp.Links.Clear()
@@ -370,7 +370,7 @@ Partial Public Class CBar
                     ' &H20000 Or 1 is SND_FILENAME with SND_ASYNC: the value is a file path, and
                     ' the call returns without waiting for the sound.
                     If Not PauseLayout And _Found And g_Notify Then PlaySound(g_NotifyFile, 0, &H20000 Or 1)
-                Case 2
+                Case TYPE_QUOTES
                     For Each objTemp In m_Labels
                         objTemp.Links.Clear()
                         objTemp.LinkColor = g_KeywordColor
@@ -491,11 +491,11 @@ Partial Public Class CBar
                 Case 0
                     If m_PopedItem > 0 Then
                         Select Case m_Type
-                            Case 0
+                            Case TYPE_HEADLINES
                                 LaunchLink(m_Items(m_PopedItem).URL)
-                            Case 1
+                            Case TYPE_AUTHENTICATED
                                 Launch("mailto:" & m_Items(m_PopedItem).URL)
-                            Case 2
+                            Case TYPE_QUOTES
                                 Launch("http://finance.yahoo.com/q?s=" & m_Stocks(m_PopedItem - 1).Symbol)
                         End Select
                     End If
@@ -576,11 +576,11 @@ Partial Public Class CBar
         If m_WritingData Then Exit Sub
         If m_Closing Then Exit Sub
         Select Case m_Type
-            Case 0
+            Case TYPE_HEADLINES
                 LaunchLink(m_Items(CType(sender, LinkLabel).Tag).URL)
-            Case 1
+            Case TYPE_AUTHENTICATED
                 Launch("mailto:" & m_Items(CType(sender, LinkLabel).Tag).URL)
-            Case 2
+            Case TYPE_QUOTES
                 Launch("http://finance.yahoo.com/q?s=" & m_Stocks(CType(sender, LinkLabel).Tag - 1).Symbol)
         End Select
     End Sub
@@ -617,7 +617,7 @@ Partial Public Class CBar
                     m_MenuItems(0).Enabled = True
                     ' Choose is 1-based, hence m_Type + 1.
                     m_MenuItems(0).Text = Choose(m_Type + 1, "Open in browser", "Send reply", "View in browser")
-                    m_MenuItems(1).Enabled = (m_Type = 0)
+                    m_MenuItems(1).Enabled = (m_Type = TYPE_HEADLINES)
                 Else
                     m_PopedItem = 0
                     m_MenuItems(0).Enabled = False

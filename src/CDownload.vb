@@ -65,7 +65,7 @@ Public Class CDownload
         End If
 
         Select Case intType
-            Case 0
+            Case CBar.TYPE_HEADLINES
                 ' Download a feed
                 Dim Net As WebClient
                 Dim StrRdr As StreamReader
@@ -126,7 +126,7 @@ Public Class CDownload
                     RaiseEvent Complete(False)
                 End Try
 
-            Case 1
+            Case CBar.TYPE_AUTHENTICATED
                 ' Download mail;
                 Dim Pop As CPOP3
 
@@ -160,7 +160,7 @@ Public Class CDownload
                 Finally
                     Pop = Nothing
                 End Try
-            Case 2
+            Case CBar.TYPE_QUOTES
                 ' Download stock info
                 Dim strAr() As String
                 Dim Net As WebClient

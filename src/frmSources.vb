@@ -177,14 +177,14 @@ Public Class frmSources
 
         tcSourceType.SelectedTab = tcSourceType.TabPages(abar.Type)
         Select Case abar.Type
-            Case 0
+            Case CBar.TYPE_HEADLINES
                 FindURL(abar.URL.ToLower)
-            Case 1
+            Case CBar.TYPE_AUTHENTICATED
                 txtMailTitle.Text = abar.Title
                 txtServer.Text = abar.URL
                 txtUsername.Text = abar.UserName
                 txtPassword.Text = abar.Password
-            Case 2
+            Case CBar.TYPE_QUOTES
                 lvwSymbols.Items.Clear()
                 For Each item In abar.Stocks
                     ' Every row gets exactly three subitems (name, min, max), so SubItems(1) to
@@ -236,7 +236,7 @@ Public Class frmSources
 
         abar.Type = tcSourceType.SelectedIndex
         Select Case abar.Type
-            Case 0
+            Case CBar.TYPE_HEADLINES
                 ' With no node or a group node selected, the bar keeps its old URL and title,
                 ' though Type is still set to 0. CheckFields keeps OK disabled in that state.
                 If Not IsNothing(tvwSources.SelectedNode) Then
@@ -254,12 +254,12 @@ Public Class frmSources
                         End If
                     End If
                 End If
-            Case 1
+            Case CBar.TYPE_AUTHENTICATED
                 abar.URL = txtServer.Text
                 abar.UserName = txtUsername.Text
                 abar.Password = txtPassword.Text
                 abar.Title = txtMailTitle.Text
-            Case 2
+            Case CBar.TYPE_QUOTES
                 abar.Title = "Stocks"
                 abar.Stocks.Clear()
                 For Each litem In lvwSymbols.Items
@@ -349,7 +349,7 @@ Public Class frmSources
     ''' </summary>
     Private Sub CheckFields(ByVal Type As Integer)
         Select Case tcSourceType.SelectedIndex
-            Case 0
+            Case CBar.TYPE_HEADLINES
                 If IsNothing(tvwSources.SelectedNode) Then
                     cmdOK.Enabled = False
                 ElseIf IsNothing(tvwSources.SelectedNode.Tag) Then
@@ -357,9 +357,9 @@ Public Class frmSources
                 Else
                     cmdOK.Enabled = (tvwSources.SelectedNode.Tag.ToString.Trim.Length > 0)
                 End If
-            Case 1
+            Case CBar.TYPE_AUTHENTICATED
                 cmdOK.Enabled = Not (txtServer.Text.Trim.Length = 0 Or txtUsername.Text.Trim.Length = 0 Or txtPassword.Text.Trim.Length = 0)
-            Case 2
+            Case CBar.TYPE_QUOTES
                 cmdOK.Enabled = (lvwSymbols.Items.Count > 0)
         End Select
     End Sub

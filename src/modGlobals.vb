@@ -281,7 +281,7 @@ Public Module modGlobals
                                 .Type = ItemToVal(xmlBars("type"))
                                 ' Only types 0 to 2 are kept, and any other value turns the bar
                                 ' into a headlines bar.
-                                If .Type < 0 Or .Type > 2 Then .Type = CBar.TYPE_HEADLINES
+                                If .Type < CBar.TYPE_HEADLINES Or .Type > CBar.TYPE_QUOTES Then .Type = CBar.TYPE_HEADLINES
                                 ' Credentials and stocks are read only for the matching type, the
                                 ' same split SaveBar uses when writing.
                                 If .Type = CBar.TYPE_AUTHENTICATED Then
