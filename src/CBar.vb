@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On 
 Imports EvneLor.modGlobals
-Imports System.Net.Sockets
-Imports System.DirectoryServices
 Imports System.Xml
 Imports System.Threading.Thread
 
@@ -304,20 +302,16 @@ Partial Public Class CBar
     ''' </summary>
     Private Sub EraseItems()
         Dim objLabel As LinkLabel
-        Dim objTemp As LinkLabel
 
-        For Each objTemp In m_Labels
-            objLabel = objTemp
+        For Each objLabel In m_Labels
             RemoveHandler objLabel.MouseEnter, AddressOf Label_MouseEnter
             RemoveHandler objLabel.MouseLeave, AddressOf Label_MouseLeave
             RemoveHandler objLabel.DoubleClick, AddressOf Label_DoubleClick
             RemoveHandler objLabel.MouseDown, AddressOf Label_MouseDown
             RemoveHandler objLabel.MouseUp, AddressOf Label_MouseUp
             RemoveHandler objLabel.MouseMove, AddressOf Label_MouseMove
-            objLabel = Nothing
-            Me.Controls.Remove(objTemp)
-            objTemp.Dispose()
-            objTemp = Nothing
+            Me.Controls.Remove(objLabel)
+            objLabel.Dispose()
         Next
         m_Labels.Clear()
         m_Items.Clear()
@@ -331,10 +325,10 @@ Partial Public Class CBar
         Dim objStock As CStock
         Dim objTemp As LinkLabel
         Dim objKeyword As CKeyword
-        Dim _Found As Boolean
+        Dim blnFound As Boolean
         Dim I As Integer
 
-        _Found = False
+        blnFound = False
         If m_WritingData And PauseLayout Then Exit Sub
         If m_ThreadWaits = True Then Exit Sub
         If m_Closing Then Exit Sub
@@ -360,7 +354,7 @@ Partial Public Class CBar
                                     ' keyword is then left unmarked.
                                     Try
                                         objTemp.Links.Add(I - 1, objKeyword.Keyword.Length)
-                                        _Found = True
+                                        blnFound = True
                                     Catch
                                     End Try
                                 End If
@@ -369,7 +363,7 @@ Partial Public Class CBar
                     Next
                     ' &H20000 Or 1 is SND_FILENAME with SND_ASYNC: the value is a file path, and
                     ' the call returns without waiting for the sound.
-                    If Not PauseLayout And _Found And g_Notify Then PlaySound(g_NotifyFile, 0, &H20000 Or 1)
+                    If Not PauseLayout And blnFound And g_Notify Then PlaySound(g_NotifyFile, 0, &H20000 Or 1)
                 Case TYPE_QUOTES
                     For Each objTemp In m_Labels
                         objTemp.Links.Clear()
@@ -382,7 +376,7 @@ Partial Public Class CBar
                             ' the lower one. A price that cannot be converted lands in the Catch
                             ' and marks nothing.
                             If (objStock.Min > 0.0# AndAlso CDbl(objStock.Price) < objStock.Min) OrElse (objStock.Max > 0.0# AndAlso objStock.Max > objStock.Min AndAlso CDbl(objStock.Price) > objStock.Max) Then
-                                _Found = True
+                                blnFound = True
                                 I = InStr(objTemp.Text, ": ", CompareMethod.Text)
                                 If I > 0 Then
                                     ' The link starts after ": ". Example: in "ABC(X): 12.50" the
@@ -395,7 +389,7 @@ Partial Public Class CBar
                         Catch
                         End Try
                     Next
-                    If Not PauseLayout And _Found And g_Warn Then PlaySound(g_WarningFile, 0, &H20000 Or 1)
+                    If Not PauseLayout And blnFound And g_Warn Then PlaySound(g_WarningFile, 0, &H20000 Or 1)
             End Select
             If PauseLayout Then Me.ResumeLayout()
             Threading.Interlocked.Decrement(m_SyncWait)
@@ -426,7 +420,6 @@ Partial Public Class CBar
     Private Sub DownloadCompleteHandler(ByVal Success As Boolean)
         Dim I As Long
         Dim objLabel As LinkLabel
-        Dim objItem As MenuItem
 
         m_ScrollTimer.Stop()
         Me.SuspendLayout()
@@ -474,10 +467,8 @@ Partial Public Class CBar
         m_Idle = True
         If Not (m_SuspendUpdate Or m_Closing) Then m_UpdateTimer.Start()
         ' Index 6 is "Update now"; the separators take indexes 2, 5 and 7 in m_MenuItems.
-        objItem = m_MenuItems(6)
-        objItem.Enabled = True
-        objItem.Text = "Update now"
-        objItem = Nothing
+        m_MenuItems(6).Enabled = True
+        m_MenuItems(6).Text = "Update now"
     End Sub
     Private Sub MenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim objFormConfig As frmConfig
@@ -546,9 +537,9 @@ Partial Public Class CBar
             ' 515, the label's bottom. Above gives top 415, so the tip ends at 495, the label's
             ' top.
             If g_UseBottom Then
-                I = (0) - objLabel.PointToClient(ptMouse).Y - .Height
+                I = -objLabel.PointToClient(ptMouse).Y - .Height
             Else
-                I = (objLabel.Height) - objLabel.PointToClient(ptMouse).Y
+                I = objLabel.Height - objLabel.PointToClient(ptMouse).Y
             End If
             .SetBounds(ptMouse.X, ptMouse.Y + I, 0, 0, _
                 BoundsSpecified.X Or BoundsSpecified.Y)
@@ -630,7 +621,6 @@ Partial Public Class CBar
     Private Sub Label_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim I As Integer
         Dim objLabel As LinkLabel
-        Dim objTemp As LinkLabel
 
         If m_InDrag Then
             ' The lower bound is minus the right edge of the label before the first visible one,
@@ -643,11 +633,8 @@ Partial Public Class CBar
             End If
             I = LimitVal(e.X - m_StartPos, 0 - I, Me.Width - m_Labels(m_ScrollStart).Left)
             Me.SuspendLayout()
-            For Each objTemp In m_Labels
-                objLabel = objTemp
-                With objLabel
-                    .Left += I
-                End With
+            For Each objLabel In m_Labels
+                objLabel.Left += I
             Next
             Me.ResumeLayout()
             ' A label moves with the drag, so the mouse keeps the same X in that label's
@@ -665,7 +652,6 @@ Partial Public Class CBar
         Dim I As Integer
         Dim intLast As Integer
         Dim intFirst As Integer
-        Dim objLabel1 As LinkLabel
         Dim objTemp As LinkLabel
 
         If Not m_WritingData And m_Labels.Count > 0 And m_SyncWait = 0 Then
@@ -727,44 +713,42 @@ Partial Public Class CBar
                     End If
                     ' Colors alternate starting from the first visible label and continue round
                     ' the wrap, so neighbours keep contrasting backgrounds.
-                    Dim _1stcolor As Boolean = (m_Labels(m_ScrollStart).BackColor.Equals(Me.BackColor))
+                    Dim blnDarken As Boolean = (m_Labels(m_ScrollStart).BackColor.Equals(Me.BackColor))
                     If (m_ScrollStart < m_Labels.Count) Then
                         For I = m_ScrollStart + 1 To m_Labels.Count
-                            objLabel1 = m_Labels(I)
-                            With objLabel1
-                                If (_1stcolor) Then
+                            With m_Labels(I)
+                                If (blnDarken) Then
                                     .BackColor = Darker(Me.BackColor, 30)
                                 Else
                                     .BackColor = Me.BackColor
                                 End If
                             End With
-                            _1stcolor = Not _1stcolor
+                            blnDarken = Not blnDarken
                         Next
                     End If
                     If m_ScrollStart > 1 Then
                         For I = 1 To m_ScrollStart - 1
-                            objLabel1 = m_Labels(I)
-                            With objLabel1
-                                If (_1stcolor) Then
+                            With m_Labels(I)
+                                If (blnDarken) Then
                                     .BackColor = Darker(Me.BackColor, 30)
                                 Else
                                     .BackColor = Me.BackColor
                                 End If
                             End With
-                            _1stcolor = Not _1stcolor
+                            blnDarken = Not blnDarken
                         Next
                     End If
                 Else
-                    Dim _1stcolor As Boolean = (m_Labels(1).BackColor.Equals(Me.BackColor))
+                    Dim blnDarken As Boolean = (m_Labels(1).BackColor.Equals(Me.BackColor))
                     For I = 2 To m_Labels.Count
                         With m_Labels(I)
                             .Left = m_Labels(I - 1).Right
-                            If (_1stcolor) Then
+                            If (blnDarken) Then
                                 .BackColor = Darker(Me.BackColor, 30)
                             Else
                                 .BackColor = Me.BackColor
                             End If
-                            _1stcolor = Not _1stcolor
+                            blnDarken = Not blnDarken
                         End With
                     Next
                 End If
@@ -812,13 +796,11 @@ Partial Public Class CBar
         UpdateSource()
     End Sub
     Private Sub CBar_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
-        Dim I As LinkLabel
-        Dim objTemp As LinkLabel
+        Dim objLabel As LinkLabel
 
         Me.SuspendLayout()
-        For Each objTemp In m_Labels
-            I = objTemp
-            I.Height = Me.Height
+        For Each objLabel In m_Labels
+            objLabel.Height = Me.Height
         Next
         Me.ResumeLayout()
     End Sub
@@ -844,13 +826,11 @@ Partial Public Class CBar
         Set(ByVal Value As Font)
             Dim objLabel As LinkLabel
             Dim objGfx As Graphics
-            Dim objTemp As LinkLabel
 
             Me.SuspendLayout()
             MyBase.Font = Value
             objGfx = Me.CreateGraphics()
-            For Each objTemp In m_Labels
-                objLabel = objTemp
+            For Each objLabel In m_Labels
                 objLabel.Font = Value
                 ' Widths are remeasured for the new font, plus 2 px.
                 objLabel.Width = objGfx.MeasureString(objLabel.Text, Value).Width + 2
@@ -884,14 +864,12 @@ Partial Public Class CBar
             ForeColor = MyBase.ForeColor
         End Get
         Set(ByVal Value As Color)
-            Dim I As LinkLabel
-            Dim objTemp As LinkLabel
+            Dim objLabel As LinkLabel
 
             Me.SuspendLayout()
             MyBase.ForeColor = Value
-            For Each objTemp In m_Labels
-                I = objTemp
-                I.ForeColor = Value
+            For Each objLabel In m_Labels
+                objLabel.ForeColor = Value
             Next
             Me.ResumeLayout()
         End Set
