@@ -53,7 +53,7 @@ Public Class CRow
 
     Public Sub AlignBars()
         Dim I, Wid As Integer
-        Dim Adjust As New Integer
+        Dim Adjust As Integer
 
         ' Adjust widths to number of bars
         If m_Bars.Count > 0 Then
@@ -197,8 +197,8 @@ Public Class CRows
     End Sub
 
     Public Function Remove(ByVal Index As Integer) As Boolean
-        Dim Top As Object
-        Dim I As Object
+        Dim Top As Integer
+        Dim I As Integer
         Dim Bars As CBars
 
         If Index > Count Or Index < 1 Then Return False

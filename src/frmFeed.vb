@@ -4,12 +4,7 @@ Public Class frmFeed
     ''' The borderless text boxes get a gray frame drawn here.
     ''' </summary>
     Private Sub frmFeed_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        Dim g As Graphics = e.Graphics
-        Dim p As Pen = Pens.Gray
-        Dim r(1) As Rectangle
-        r(0) = BoundsToRect(txtRssTitle.Bounds)
-        r(1) = BoundsToRect(txtRssUrl.Bounds)
-        g.DrawRectangles(p, r)
+        e.Graphics.DrawRectangles(Pens.Gray, New Rectangle() {BoundsToRect(txtRssTitle.Bounds), BoundsToRect(txtRssUrl.Bounds)})
     End Sub
 
     Private Sub TextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRssTitle.TextChanged, txtRssUrl.TextChanged
@@ -17,7 +12,7 @@ Public Class frmFeed
         If Not IsNothing(t.Text) Then
             ' Strips line breaks Enter adds in these multiline boxes; assigning Text re-raises
             ' this event, which stops once nothing changes.
-            t.Text = t.Text.Trim(Chr(13), Chr(10))
+            t.Text = t.Text.Trim(ControlChars.Cr, ControlChars.Lf)
         End If
         t = Nothing
     End Sub

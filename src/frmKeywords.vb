@@ -81,7 +81,7 @@ Public Class frmKeywords
     Private Sub cmdBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
         Dim DLG As New OpenFileDialog
         With DLG
-            .AddExtension() = True
+            .AddExtension = True
             .CheckFileExists = True
             .CheckPathExists = True
             .DefaultExt = "wav"
@@ -107,7 +107,6 @@ Public Class frmKeywords
     Private Sub cmdColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdColor.Click
         Dim DLG As New ColorDialog
         With DLG
-            .AnyColor = True
             .AnyColor = True
             .Color = g_KeywordColor
             .FullOpen = True

@@ -144,23 +144,21 @@ Public Class frmMain
 
     Private Sub LoadSearchMenu()
         Dim s As String
-        Dim sSplit As String
         Dim c As Integer
         Dim res As New ResourceManager("EvneLor.src", System.Reflection.Assembly.GetExecutingAssembly())
 
         s = res.GetString("search")
 
         If IsNothing(s) = False Then
-            sSplit = s
             ' Each LF-separated line of the "search" resource must read "name|url". Menu item c
             ' and m_SearchURL(c) share an index, and the item at m_SearchIndex starts checked.
-            Dim sSearches() As String = sSplit.Split(Microsoft.VisualBasic.ChrW(10))
+            Dim sSearches() As String = s.Split(ControlChars.Lf)
             Dim sSearch() As String
 
             ReDim m_SearchURL(sSearches.Length - 1)
 
             For c = 0 To sSearches.Length - 1
-                sSearch = sSearches(c).Split(Microsoft.VisualBasic.ChrW(124))
+                sSearch = sSearches(c).Split("|"c)
                 mnuSearch.MenuItems.Add(sSearch(0), AddressOf MenuItemSearch_Click).Checked = (c = m_SearchIndex)
                 m_SearchURL(c) = sSearch(1)
             Next

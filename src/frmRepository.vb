@@ -33,10 +33,10 @@ Partial Public Class frmRepository
         docRepository.Load(strPath)
 
         'Get root element:
-        ndRoot = CType(docRepository.Item("data"), XmlElement)
+        ndRoot = docRepository.Item("data")
         If IsNothing(ndRoot) Then Return
 
-        ndRoot = CType(ndRoot.Item("headlines"), XmlElement)
+        ndRoot = ndRoot.Item("headlines")
         If IsNothing(ndRoot) Then Return
 
         ' Every child of "headlines" must be an element, or the loop variable's cast fails.

@@ -69,7 +69,6 @@ Public Module modGlobals
     Public Sub Launch(ByVal strCmd As String)
         'Launches some command/file
         If IsNothing(strCmd) = False AndAlso strCmd.Length > 0 Then
-            Dim cmd As New Process
             Try
                 ' A URL or file path opens with the shell's default program; Mono's shell cannot
                 ' open a URL, so on Unix the desktop's xdg-open does. On any failure the text goes
