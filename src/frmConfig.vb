@@ -44,18 +44,18 @@ Partial Public Class frmConfig
     ''' less also gives it. An index past the end, or an empty Parent, gives Nothing.
     ''' </summary>
     Private Function GetNode(ByVal Parent As TreeNodeCollection, ByVal Index As Integer) As TreeNode
-        Dim NBar As TreeNode
+        Dim Node As TreeNode
         Dim i As Integer
 
-        If Parent.Count > 0 Then NBar = Parent.Item(0)
+        If Parent.Count > 0 Then Node = Parent.Item(0)
         For i = 1 To Index - 1
-            If IsNothing(NBar) Then
+            If IsNothing(Node) Then
                 Exit For
             End If
-            NBar = NBar.NextNode
+            Node = Node.NextNode
         Next i
 
-        Return NBar
+        Return Node
     End Function
 #End Region
 
@@ -409,8 +409,8 @@ Partial Public Class frmConfig
     Private Sub tvwBars_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tvwBars.DragDrop
         Dim DestNode As TreeNode
         Dim SourceNode As TreeNode
-        Dim ix As Integer
-        Dim iy As Integer
+        Dim SourceBar As Integer
+        Dim SourceRow As Integer
         Dim Target As Integer
         Dim NewBar As CBar
 
@@ -418,17 +418,17 @@ Partial Public Class frmConfig
         ' is a row here.
         DestNode = tvwBars.GetNodeAt(tvwBars.PointToClient(New Point(e.X, e.Y)))
         SourceNode = CType(e.Data.GetData(GetType(TreeNode)), TreeNode)
-        ix = GetSiblingPosition(SourceNode)
-        iy = GetSiblingPosition(SourceNode.Parent)
+        SourceBar = GetSiblingPosition(SourceNode)
+        SourceRow = GetSiblingPosition(SourceNode.Parent)
         Target = GetSiblingPosition(DestNode)
         ' Both positions are taken from the tree before it changes. The bar is added to the target
-        ' row before it is removed at ix from the source row.
-        NewBar = g_Rows.Item(Target).Bars.Add(g_Rows.Item(iy).Bars.Item(ix))
+        ' row before it is removed at SourceBar from the source row.
+        NewBar = g_Rows.Item(Target).Bars.Add(g_Rows.Item(SourceRow).Bars.Item(SourceBar))
         NewBar.Top = g_Rows.Item(Target).Top
         NewBar.Height = g_Rows.Item(Target).Height
         NewBar = Nothing
-        g_Rows.Item(iy).Bars.Remove(ix)
-        g_Rows.Item(iy).AlignBars()
+        g_Rows.Item(SourceRow).Bars.Remove(SourceBar)
+        g_Rows.Item(SourceRow).AlignBars()
         g_Rows.Item(Target).AlignBars()
         SourceNode.Remove()
         DestNode.Nodes.Add(SourceNode)

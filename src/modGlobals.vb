@@ -214,10 +214,8 @@ Public Module modGlobals
         'if the config is not possible it will simply abort
         Dim xmlDoc As New XmlDocument
         Dim xmlCfg As XmlElement
-        Dim xmlRows As XmlNode
-        Dim xmlBars As XmlNode
+        Dim xmlRow As XmlNode
         Dim xmlBar As XmlNode
-        Dim xmlStocks As XmlNode
         Dim xmlStock As XmlNode
         Dim objRow As CRow
         Dim objBar As CBar
@@ -244,30 +242,30 @@ Public Module modGlobals
             'Read all the rows
             xmlCfg = xmlCfg.Item("rows")
             If IsNothing(xmlCfg) = False Then
-                For Each xmlRows In xmlCfg.ChildNodes
+                For Each xmlRow In xmlCfg.ChildNodes
                     ' Rows stack downward by adding each height to intTop. Heights are clamped to
                     ' 20..40, and a missing height reads as 0 and becomes 20. For example, heights
                     ' 25 and 30 give tops 0 and 25, and the next row starts at 55.
-                    objRow = g_Rows.Add(Owner, intTop, LimitVal(ItemToVal(xmlRows("height")), 20, 40))
-                    objRow.Title = ItemToStr(xmlRows.Item("title"))
+                    objRow = g_Rows.Add(Owner, intTop, LimitVal(ItemToVal(xmlRow("height")), 20, 40))
+                    objRow.Title = ItemToStr(xmlRow.Item("title"))
                     intTop += objRow.Height
-                    If IsNothing(xmlRows.Item("bars")) = False Then
+                    If IsNothing(xmlRow.Item("bars")) = False Then
                         'Read all the bars in the row
-                        For Each xmlBars In xmlRows.Item("bars").ChildNodes
+                        For Each xmlBar In xmlRow.Item("bars").ChildNodes
                             ' Scroll speed is clamped to 10..1000 and update speed to
                             ' 60000..86400000, so missing values become 10 and 60000. Each bar
                             ' starts at 0,0 with width 10 and the row height. AlignBars runs only
                             ' after every bar of the row is added.
                             objBar = objRow.Bars.Add(Owner, _
-                                LimitVal(ItemToVal(xmlBars("scrollspeed")), 10, 1000), _
-                                LimitVal(ItemToVal(xmlBars("updatespeed")), 60000, 86400000), _
+                                LimitVal(ItemToVal(xmlBar("scrollspeed")), 10, 1000), _
+                                LimitVal(ItemToVal(xmlBar("updatespeed")), 60000, 86400000), _
                                 0, 0, 10, objRow.Height, _
-                                ItemToStr(xmlBars("url")))
+                                ItemToStr(xmlBar("url")))
                             With objBar
-                                .Title = ItemToStr(xmlBars("title"))
-                                .BackColor = Color.FromArgb(ItemToVal(xmlBars("backcolor")))
-                                .ForeColor = Color.FromArgb(ItemToVal(xmlBars("forecolor")))
-                                strFontName = ItemToStr(xmlBars("fontname"))
+                                .Title = ItemToStr(xmlBar("title"))
+                                .BackColor = Color.FromArgb(ItemToVal(xmlBar("backcolor")))
+                                .ForeColor = Color.FromArgb(ItemToVal(xmlBar("forecolor")))
+                                strFontName = ItemToStr(xmlBar("fontname"))
                                 ' An empty font name falls back to Arial, and the size is clamped
                                 ' to 6..24.
                                 If strFontName.Length = 0 Then strFontName = "Arial"
@@ -275,32 +273,32 @@ Public Module modGlobals
                                 ' Bold plus Italic is stored as 3.
                                 .Font = New Font( _
                                     strFontName, _
-                                    CSng(Math.Min(Math.Max(Val(Replace(ItemToStr(xmlBars("fontsize")), ",", ".")), 6), 24)), _
-                                    CType(ItemToVal(xmlBars("fontstyle")), FontStyle))
-                                .Type = ItemToVal(xmlBars("type"))
+                                    CSng(Math.Min(Math.Max(Val(Replace(ItemToStr(xmlBar("fontsize")), ",", ".")), 6), 24)), _
+                                    CType(ItemToVal(xmlBar("fontstyle")), FontStyle))
+                                .Type = ItemToVal(xmlBar("type"))
                                 ' Only types 0 to 2 are kept, and any other value turns the bar
                                 ' into a headlines bar.
                                 If .Type < CBar.TYPE_HEADLINES Or .Type > CBar.TYPE_QUOTES Then .Type = CBar.TYPE_HEADLINES
                                 ' Credentials and stocks are read only for the matching type, the
                                 ' same split SaveBar uses when writing.
                                 If .Type = CBar.TYPE_AUTHENTICATED Then
-                                    .UserName = ItemToStr(xmlBars("username"))
-                                    .Password = ItemToStr(xmlBars("password"))
+                                    .UserName = ItemToStr(xmlBar("username"))
+                                    .Password = ItemToStr(xmlBar("password"))
                                 ElseIf .Type = CBar.TYPE_QUOTES Then
-                                    If IsNothing(xmlBars("stocks")) = False Then
+                                    If IsNothing(xmlBar("stocks")) = False Then
                                         objStocks = .Stocks
-                                        For Each xmlStocks In xmlBars("stocks").ChildNodes
+                                        For Each xmlStock In xmlBar("stocks").ChildNodes
                                             objCurStock = objStocks.Add( _
-                                                ItemToStr(xmlStocks("symbol")), _
-                                                ItemToStr(xmlStocks("name")))
+                                                ItemToStr(xmlStock("symbol")), _
+                                                ItemToStr(xmlStock("name")))
                                             ' Val only reads "." as a decimal point, while SaveBar
                                             ' writes prices with the current culture, so commas
                                             ' become dots first. For example, a saved "12,5" loads
                                             ' as 12.5.
-                                            objCurStock.Price = Val(Replace(ItemToStr(xmlStocks("price")), ",", "."))
-                                            objCurStock.Change = ItemToStr(xmlStocks("change"))
-                                            objCurStock.Min = Val(Replace(ItemToStr(xmlStocks("min")), ",", "."))
-                                            objCurStock.Max = Val(Replace(ItemToStr(xmlStocks("max")), ",", "."))
+                                            objCurStock.Price = Val(Replace(ItemToStr(xmlStock("price")), ",", "."))
+                                            objCurStock.Change = ItemToStr(xmlStock("change"))
+                                            objCurStock.Min = Val(Replace(ItemToStr(xmlStock("min")), ",", "."))
+                                            objCurStock.Max = Val(Replace(ItemToStr(xmlStock("max")), ",", "."))
                                             objCurStock = Nothing
                                         Next
                                         objStocks = Nothing
