@@ -39,8 +39,8 @@ Public Class CSuperTip
                 ' A tool window stays off the taskbar, no-activate keeps focus where it was, and
                 ' topmost keeps the tip above other windows.
                 .ExStyle = .ExStyle Or _
-                      MyClass.WS_EX_TOOLWINDOW Or MyClass.WS_EX_NOACTIVATE Or _
-                      MyClass.WS_EX_TOPMOST
+                      WS_EX_TOOLWINDOW Or WS_EX_NOACTIVATE Or _
+                      WS_EX_TOPMOST
                 ' A zero parent makes this a top-level window instead of a child of some form.
                 .Parent = IntPtr.Zero
             End With
@@ -58,7 +58,7 @@ Public Class CSuperTip
                         New PointF(0, 0), _
                         New PointF(Width, m_TitleHeight), _
                         Color.FromArgb(-328976), _
-                        Color.FromArgb(-1) _
+                        Color.White _
                   ), _
                   New RectangleF(0, 0, Width, m_TitleHeight) _
             )
@@ -67,8 +67,8 @@ Public Class CSuperTip
                         New Drawing2D.LinearGradientBrush( _
                               New PointF(0, m_TitleHeight), _
                               New PointF(Width, m_TitleHeight), _
-                              Color.FromArgb(-8355712), _
-                              Color.FromArgb(-1) _
+                              Color.Gray, _
+                              Color.White _
                         ) _
                   ), _
                   0, _
@@ -95,7 +95,7 @@ Public Class CSuperTip
                   New Drawing2D.LinearGradientBrush( _
                         New PointF(0, Height - m_FooterHeight + 1), _
                         New PointF(Width, Height), _
-                        Color.FromArgb(-1), _
+                        Color.White, _
                         Color.FromArgb(-986896) _
                   ), _
                   New RectangleF(0, Height - m_FooterHeight + 1, Width, m_FooterHeight) _
@@ -105,8 +105,8 @@ Public Class CSuperTip
                         New Drawing2D.LinearGradientBrush( _
                               New PointF(0, Height - m_FooterHeight), _
                               New PointF(Width, Height - m_FooterHeight), _
-                              Color.FromArgb(-1), _
-                              Color.FromArgb(-8355712) _
+                              Color.White, _
+                              Color.Gray _
                         ) _
                   ), _
                   0, _

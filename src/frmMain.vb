@@ -201,13 +201,6 @@ Public Class frmMain
                 screenRC.bottom = .Bottom
             End With
 
-            ' These are the X, Y, Width and Height flags, so SetBounds applies all four values
-            ' from the reserved rectangle.
-            Const SET_WIDTH_HEIGHT As Integer = &H1 Or _
-                                                &H2 Or _
-                                                &H4 Or _
-                                                &H8
-
             If g_UseBottom Then
                 screenRC = AdjustAppBar(ABM_QUERYPOS, ABE_BOTTOM, screenRC)
                 screenRC.top = screenRC.bottom - Height
@@ -218,7 +211,7 @@ Public Class frmMain
                 screenRC = AdjustAppBar(ABM_SETPOS, ABE_TOP, screenRC)
             End If
 
-            SetBounds(screenRC.left, screenRC.top, screenRC.right - screenRC.left, screenRC.bottom - screenRC.top, SET_WIDTH_HEIGHT)
+            SetBounds(screenRC.left, screenRC.top, screenRC.right - screenRC.left, screenRC.bottom - screenRC.top, BoundsSpecified.All)
 
             mnuAlignBottom.Checked = g_UseBottom
             mnuAlignTop.Checked = Not g_UseBottom
