@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 7: what the mouse and the bar menu do with the items of a bar.
+''' What the mouse and the bar menu do with the items of a bar.
 ''' </summary>
 Public Class ActionTests
     Inherits BarFixture

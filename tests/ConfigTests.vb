@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 10: the Rows and bars dialog on the rows of frmMain, and the settings it saves.
+''' The Rows and bars dialog on the rows of frmMain, and the settings it saves.
 ''' </summary>
 Public Class ConfigTests
     Inherits MainFixture

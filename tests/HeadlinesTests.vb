@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 2 and 3: headlines bars and the ad feed, and the rules they rest on.
+''' Headlines bars and the ad feed, and the rules they rest on.
 ''' </summary>
 Public Class HeadlinesTests
     Inherits BarFixture

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 13: the keywords dialog, opened from the tray menu of frmMain.
+''' The keywords dialog, opened from the tray menu of frmMain.
 ''' </summary>
 Public Class KeywordDialogTests
     Inherits MainFixture

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 6: keywords in item titles, and the matching rule of CheckKeywords.
+''' Keywords in item titles, and the matching rule of CheckKeywords.
 ''' </summary>
 Public Class KeywordTests
     Inherits BarFixture

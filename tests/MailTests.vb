@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 4: the mail bar against dovecot (stubs/serve.sh: user reader, password secret), the
+''' The mail bar against dovecot (stubs/serve.sh: user reader, password secret), the
 ''' ParseFile rules for subjects and senders, and CPOP3's refusals.
 ''' </summary>
 Public Class MailTests

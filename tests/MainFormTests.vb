@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 8, 9, 14 and 15: the search bar and the tray menu of frmMain, loaded as the start loads it.
+''' The search bar and the tray menu of frmMain, loaded as the start loads it.
 ''' </summary>
 Public Class MainFormTests
     Inherits MainFixture

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 5: the quotes bar, with ParseStock on up and down pages and the min/max rules of
+''' The quotes bar, with ParseStock on up and down pages and the min/max rules of
 ''' CheckKeywords.
 ''' </summary>
 Public Class QuotesTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 12: the repository dialog, and the repository.xml rules it rests on.
+''' The repository dialog, and the repository.xml rules it rests on.
 ''' </summary>
 Public Class RepositoryTests
     Inherits AppFolder

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 11: the data source dialog on the bar of settings.xml, with custom feeds in repository.xml,
+''' The data source dialog on the bar of settings.xml, with custom feeds in repository.xml,
 ''' the mail fields and stock symbols through frmSymbol.
 ''' </summary>
 Public Class SourcesTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 1: the start, as My.Application runs it with frmMain as the main form.
+''' The start, as My.Application runs it with frmMain as the main form.
 ''' </summary>
 Public Class StartTests
     Inherits AppFolder
